@@ -246,7 +246,7 @@ Partial Public Class NewMainForm
 
             ' In silent mode the window is never shown, so the application exits after the
             ' attempt.
-            If My.Application.RunSilent() = True Then
+            If My.Application.RunSilent = True Then
                 'If its been run in silent mode and nothing could be done, then must close since the window will not
                 'be displayed
                 Application.Exit()

@@ -973,7 +973,7 @@ Partial Public NotInheritable Class Non_Form_Routines
         End Try
 
 
-        dhcps.SearchType = DHCPClient.DhcpGetClientInfoSearchTypes.Enumerate_ByHwAddress
+        dhcps.SearchType = DHCPClient.DhcpGetClientInfoSearchTypes.Enumerate_ByName
 
         dhcps.ClientName = hostname
 
