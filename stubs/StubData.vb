@@ -24,11 +24,17 @@ Namespace ManagePC.Stubs
 
         ''' <summary>The machine's data, or Nothing when it has none.</summary>
         Public Shared Function Machine(ByVal name As String) As XElement
-            Dim file = FileName(name)
+            Return Load(FileName(name))
+        End Function
+
+        Private Shared Function Load(ByVal file As String) As XElement
             SyncLock Docs
                 Dim doc As XDocument = Nothing
+                If Not IO.File.Exists(file) Then
+                    Docs.Remove(file)
+                    Return Nothing
+                End If
                 If Not Docs.TryGetValue(file, doc) Then
-                    If Not IO.File.Exists(file) Then Return Nothing
                     doc = XDocument.Load(file)
                     Docs(file) = doc
                 End If
@@ -38,7 +44,7 @@ Namespace ManagePC.Stubs
 
         ''' <summary>The domain's data (directory.xml), or Nothing when no domain is reachable.</summary>
         Public Shared Function Directory() As XElement
-            Return Machine("DIRECTORY")
+            Return Load(IO.Path.Combine(Folder, "directory.xml"))
         End Function
 
         ''' <summary>Writes a changed machine or domain back to its file, so later queries and runs see it.</summary>
