@@ -26,6 +26,9 @@ Public NotInheritable Class ConnectionHandler
             pingResult = pingRequest.Send(computername)
         Catch ex As System.Net.NetworkInformation.PingException
             WriteLog(ex.Message)
+        Catch ex As System.Net.Sockets.SocketException
+            ' Mono raises the lookup's own SocketException where .NET wraps it in a PingException.
+            WriteLog(ex.Message)
         End Try
 
         If Not (pingResult Is Nothing) Then

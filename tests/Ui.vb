@@ -33,18 +33,24 @@ Public NotInheritable Class Ui
         ' The UI thread must not touch this class's shared fields before this constructor ends.
         Dim ready As New ManualResetEvent(False)
         Dim holder As Control = Nothing
+        Dim failure As Exception = Nothing
         Dim uiThread As New Thread(Sub()
-                                       Dim c As New Control()
-                                       c.CreateControl()
-                                       Dim h = c.Handle
-                                       holder = c
+                                       Try
+                                           Dim c As New Control()
+                                           c.CreateControl()
+                                           Dim h = c.Handle
+                                           holder = c
+                                       Catch ex As Exception
+                                           failure = ex
+                                       End Try
                                        ready.Set()
-                                       System.Windows.Forms.Application.Run()
+                                       If failure Is Nothing Then System.Windows.Forms.Application.Run()
                                    End Sub)
         uiThread.SetApartmentState(ApartmentState.STA)
         uiThread.IsBackground = True
         uiThread.Start()
         ready.WaitOne()
+        If failure IsNot Nothing Then Throw failure
         Invoker = holder
         Dim answering As New Thread(AddressOf AnswerDialogs) With {.IsBackground = True}
         answering.Start()
