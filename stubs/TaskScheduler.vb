@@ -319,9 +319,9 @@ Namespace Microsoft.Win32.TaskScheduler
                 ElseIf t Is GetType(Integer()) Then
                     v = a.Value.Split(" "c).Select(Function(s) Integer.Parse(s)).ToArray()
                 ElseIf t Is GetType(TimeSpan) Then
-                    v = TimeSpan.Parse(a.Value)
+                    v = Xml.XmlConvert.ToTimeSpan(a.Value)
                 ElseIf t Is GetType(DateTime) Then
-                    v = DateTime.Parse(a.Value, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.RoundtripKind)
+                    v = Xml.XmlConvert.ToDateTime(a.Value, Xml.XmlDateTimeSerializationMode.RoundtripKind)
                 Else
                     v = Convert.ChangeType(a.Value, t, Globalization.CultureInfo.InvariantCulture)
                 End If
@@ -337,9 +337,8 @@ Namespace Microsoft.Win32.TaskScheduler
                 Triggers.Select(Function(t) New XElement(t.GetType().Name, Props(t).Select(Function(a) TriggerAttribute(t, a)))))
         End Function
 
-        ''' <summary>Dates keep their time exactly; the days of a month are written as "1 15".</summary>
+        ''' <summary>The days of a month are written as "1 15".</summary>
         Private Shared Function TriggerAttribute(ByVal t As Trigger, ByVal a As XAttribute) As XAttribute
-            If a.Name.LocalName.EndsWith("Boundary") Then Return New XAttribute(a.Name, CDate(a.Value).ToString("o"))
             If TypeOf t Is MonthlyTrigger AndAlso a.Name.LocalName = "DaysOfMonth" Then Return New XAttribute(a.Name, String.Join(" ", DirectCast(t, MonthlyTrigger).DaysOfMonth))
             Return a
         End Function

@@ -180,6 +180,8 @@ Namespace ManagePC.Stubs
                     Dim wanted = upper.Replace("GET", String.Empty).Replace("VALUE", String.Empty)
                     Dim actual = If(value Is Nothing, Nothing, CStr(value.Attribute("type")).Replace("REG_", String.Empty).Replace("_", String.Empty).Replace("SZ", "STRING"))
                     If actual = "EXPANDSTRING" Then actual = "EXPANDEDSTRING"
+                    ' GetStringValue reads an expandable string as it is stored, unexpanded.
+                    If wanted = "STRING" AndAlso actual = "EXPANDEDSTRING" Then actual = wanted
                     If value Is Nothing Then
                         out("ReturnValue") = 1UI
                     ElseIf actual <> wanted Then

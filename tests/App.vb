@@ -38,4 +38,33 @@ Friend Module App
         Return XElement.Load(Ui.Path("stubdata/" & name & ".xml"))
     End Function
 
+    ''' <summary>Opens the main window against the domain and scans PC042 by clicking it in the tree.</summary>
+    Public Sub ScanPC042()
+        Ui.Reset()
+        OpenMainForm(False)
+        DomainTests.Browse("Workstations/Accounts/PC042")
+    End Sub
+
+    ''' <summary>Selects the item with the given text in a list, then clicks a menu item.</summary>
+    Public Sub ClickOn(ByVal list As Func(Of ManagePC.NewMainForm, ListView), ByVal text As String, ByVal menu As Func(Of ManagePC.NewMainForm, ToolStripItem))
+        Ui.Run(Sub()
+                   ShowList(list(Form))
+                   For Each item As ListViewItem In list(Form).Items
+                       item.Selected = (item.Text = text)
+                   Next
+                   menu(Form).PerformClick()
+               End Sub)
+    End Sub
+
+    ''' <summary>Brings a list's tab to the front, as a user does before working in it.</summary>
+    Public Sub ShowList(ByVal list As ListView)
+        Dim page = CType(list.Parent, TabPage)
+        CType(page.Parent, TabControl).SelectedTab = page
+    End Sub
+
+    ''' <summary>The first column of a list.</summary>
+    Public Function Names(ByVal list As Func(Of ManagePC.NewMainForm, ListView)) As List(Of String)
+        Return Rows(list).Select(Function(r) r.Split("|"c)(0)).ToList()
+    End Function
+
 End Module
