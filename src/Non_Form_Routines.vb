@@ -141,7 +141,7 @@ Partial Public NotInheritable Class Non_Form_Routines
         If RD_ValueToGet = 1 Then
             If ConfirmAction("Remote Desktop appears to be disabled on the remote machine.  Do you wish to enable it?") = DialogResult.Yes Then
                 Try
-                    RDR.SetValue(RegHive.HKEY_LOCAL_MACHINE, RD_RegistryKey, "fDenyTsConnections", 0)
+                    RDR.SetValue(RegHive.HKEY_LOCAL_MACHINE, RD_RegistryKey, "fDenyTSConnections", 0)
                 Catch ex As Exception
                     ShowError(ex)
                 End Try

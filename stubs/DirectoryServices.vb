@@ -234,7 +234,8 @@ Namespace System.DirectoryServices
         Public Sub CommitChanges()
             Dim d = Data()
             For Each kv In Pending
-                d.SetAttributeValue(kv.Key, kv.Value)
+                Dim existing = d.Attributes().FirstOrDefault(Function(a) String.Equals(a.Name.LocalName, kv.Key, StringComparison.OrdinalIgnoreCase))
+                d.SetAttributeValue(If(existing Is Nothing, kv.Key, existing.Name.LocalName), kv.Value)
             Next
             Pending.Clear()
             StubData.Save(d.Document.Root)

@@ -10,13 +10,29 @@ dotnet build tests/ManagePC.Tests.vbproj -nologo -v q
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 scratch=$(mktemp -d)
 out="$scratch/out.txt"
+# A display of the run's own, so that no other X server's cookie or leftovers get in the way.
+display=90
+while [ -e "/tmp/.X$display-lock" ] || [ -e "/tmp/.X11-unix/X$display" ]; do display=$((display + 1)); done
+Xvfb ":$display" -screen 0 1280x800x24 -nolisten tcp >"$scratch/xvfb.log" 2>&1 &
+xvfb=$!
+trap 'kill $xvfb 2>/dev/null' EXIT
+for _ in $(seq 50); do [ -e "/tmp/.X11-unix/X$display" ] && break; sleep 0.1; done
+# The runner sits beside the tests, so that the program finds its stylesheets beside "its" executable.
+cp "$(dirname "$runner")"/xunit.* tests/bin/Debug/
 set +e
-HOME="$scratch" MONO_IOMAP=all PATH="$PWD/stubs/programs:$PATH" MANAGEPC_RECORDER_LOG="$scratch/programs.log" \
-  xvfb-run -a -s "-screen 0 1280x800x24" mono "$runner" tests/bin/Debug/ManagePC.Tests.dll -noappdomain -parallel none 2>&1 | tee "$out"
+DISPLAY=":$display" HOME="$scratch" MONO_IOMAP=all PATH="$PWD/stubs/programs:$PATH" MANAGEPC_RECORDER_LOG="$scratch/programs.log" \
+  mono tests/bin/Debug/xunit.console.exe tests/bin/Debug/ManagePC.Tests.dll -noappdomain -parallel none 2>&1 | tee "$out"
 code=${PIPESTATUS[0]}
 set -e
+kill "$xvfb" 2>/dev/null || true
 total=$(grep -o 'Total: [0-9]*' "$out" | tail -1 | grep -o '[0-9]*' || echo 0)
 failed=$(grep -o 'Failed: [0-9]*' "$out" | tail -1 | grep -o '[0-9]*' || echo 0)
 errors=$(grep -o 'Errors: [0-9]*' "$out" | tail -1 | grep -o '[0-9]*' || echo 0)
 echo "$((total - failed)) passed, $((failed + errors)) failed"
-exit "$code"
+# Mono's Windows Forms can crash in finalizers as the runner exits, after the summary is written:
+# with a summary, it decides.
+if grep -q 'TEST EXECUTION SUMMARY' "$out"; then
+  [ "$total" -gt 0 ] && [ "$((failed + errors))" -eq 0 ]
+else
+  exit "$code"
+fi
