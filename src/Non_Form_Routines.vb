@@ -721,7 +721,7 @@ Partial Public NotInheritable Class Non_Form_Routines
     End Sub
     Public Shared Sub DeleteFavourite(ByVal fav As String)
         Dim Regkey As Microsoft.Win32.RegistryKey
-        Regkey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\ManagePC\\Favourites\\", True)
+        Regkey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\ManagePC\\Favourites", True)
         ' DeleteValue throws if no value with this name exists.
         Regkey.DeleteValue(fav)
         ListViewHandler.GetFavourites()

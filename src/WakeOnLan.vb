@@ -18,7 +18,7 @@ Public Class WakeOnLan
             client.EnableBroadcast = True
             client.Send(packet.ToArray(), packet.Count, My.Settings.WakeOnLanAddress, 9)
         End Using
-        Non_Form_Routines.WriteLog("Wake-on-LAN packet sent to " & macAddress)
+        Non_Form_Routines.WriteLog("Wake-on-LAN packet for " & macAddress & " sent to " & My.Settings.WakeOnLanAddress)
     End Sub
 
 End Class

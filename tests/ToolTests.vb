@@ -52,6 +52,7 @@ Public Class ToolTests
         Assert.Contains(Ui.Messages, Function(m) m.StartsWith("Could not find ") AndAlso m.Contains("no-such-viewer.exe"))
         Settings.VNCEXELocation = IO.Path.Combine(Programs, "vncviewer.exe")
         Settings.VNCVersion = "UltraVNC"
+        Settings.VNCPort = 5900
         Click(Function(f) f.mnui_VNC)
         Assert.True(Recorded("vncviewer.exe PC042::5900"))
     End Sub

@@ -72,13 +72,14 @@ Public NotInheritable Class Ui
     Public Shared Function Run(Of T)(ByVal f As Func(Of T)) As T
         Dim result As T = Nothing
         Dim err As Exception = Nothing
-        Invoker.Invoke(New MethodInvoker(Sub()
-                                             Try
-                                                 result = f()
-                                             Catch ex As Exception
-                                                 err = ex
-                                             End Try
-                                         End Sub))
+        Dim pending = Invoker.BeginInvoke(New MethodInvoker(Sub()
+                                                             Try
+                                                                 result = f()
+                                                             Catch ex As Exception
+                                                                 err = ex
+                                                             End Try
+                                                         End Sub))
+        If Not pending.AsyncWaitHandle.WaitOne(60000) Then Throw New TimeoutException("The UI thread did not finish within a minute; messages: " & String.Join(" / ", Messages))
         If err IsNot Nothing Then Throw New TargetInvocationException(err)
         Return result
     End Function
@@ -130,7 +131,16 @@ Public NotInheritable Class Ui
                 f.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
             ElseIf TypeOf reply Is Action(Of Form) Then
                 Dim handler = CType(reply, Action(Of Form))
-                f.BeginInvoke(New MethodInvoker(Sub() handler(f)))
+                f.BeginInvoke(New MethodInvoker(Sub()
+                                                    Try
+                                                        handler(f)
+                                                    Catch ex As Exception
+                                                        SyncLock Replies
+                                                            Messages.Add("Answering " & t.Name & " failed: " & ex.ToString)
+                                                        End SyncLock
+                                                        f.Close()
+                                                    End Try
+                                                End Sub))
             Else
                 f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
             End If

@@ -15,7 +15,7 @@ display=90
 while [ -e "/tmp/.X$display-lock" ] || [ -e "/tmp/.X11-unix/X$display" ]; do display=$((display + 1)); done
 Xvfb ":$display" -screen 0 1280x800x24 -nolisten tcp >"$scratch/xvfb.log" 2>&1 &
 xvfb=$!
-trap 'kill $xvfb 2>/dev/null' EXIT
+trap 'kill $xvfb 2>/dev/null || true' EXIT
 for _ in $(seq 50); do [ -e "/tmp/.X11-unix/X$display" ] && break; sleep 0.1; done
 # The runner sits beside the tests, so that the program finds its stylesheets beside "its" executable.
 cp "$(dirname "$runner")"/xunit.* tests/bin/Debug/
@@ -32,7 +32,7 @@ echo "$((total - failed)) passed, $((failed + errors)) failed"
 # Mono's Windows Forms can crash in finalizers as the runner exits, after the summary is written:
 # with a summary, it decides.
 if grep -q 'TEST EXECUTION SUMMARY' "$out"; then
-  [ "$total" -gt 0 ] && [ "$((failed + errors))" -eq 0 ]
-else
-  exit "$code"
+  [ "$total" -gt 0 ] && [ "$((failed + errors))" -eq 0 ] && exit 0
+  exit 1
 fi
+exit "$code"

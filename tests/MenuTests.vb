@@ -1,0 +1,102 @@
+''' <summary>The File, Tools, Help and Reporting menus, and Wake-on-LAN.</summary>
+<Collection("UI")>
+Public Class MenuTests
+
+    ''' <summary>Answers a save dialog with a file name in the scratch folder.</summary>
+    Private Shared Function SaveAs(ByVal name As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim controls = New List(Of Control) From {f}
+                   For i = 0 To Integer.MaxValue
+                       If i >= controls.Count Then Exit For
+                       controls.AddRange(controls(i).Controls.Cast(Of Control)())
+                   Next
+                   controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Ui.Path(name)
+                   controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub HtmlRtfAndExcelReportsHoldTheScannedMachine()
+        ScanPC042()
+        Ui.Answer(SaveAs("PC042.html"))
+        Ui.Run(Sub() Form.mnui_HTMLReport.PerformClick())
+        Dim html = IO.File.ReadAllText(Ui.Path("PC042.html"))
+        Assert.Contains("<h2>Time Zone</h2>", html)
+        Assert.Contains("<td>RemoteRegistry</td>", html)
+        Ui.Answer(SaveAs("PC042.rtf"))
+        Ui.Run(Sub() Form.RTFReportToolStripMenuItem.PerformClick())
+        Dim rtf = IO.File.ReadAllText(Ui.Path("PC042.rtf"))
+        Assert.StartsWith("{\rtf1", rtf)
+        Assert.Contains("H\tab \\\\fileserver\\home\\jsmith", rtf)
+        Ui.Run(Sub() Form.ExcelReportToolStripMenuItem.PerformClick())
+        Dim book = IO.Directory.GetDirectories(Ui.Path("stubdata/excel")).OrderBy(Function(d) IO.Directory.GetCreationTime(d)).Last()
+        Dim services = IO.File.ReadAllLines(IO.Path.Combine(book, "lv_Services.csv"))
+        Assert.Equal("Service Name,Display Name,State,Start Mode,Account,File Name,Description", services(0))
+        Assert.Contains(services, Function(l) l.StartsWith("RemoteRegistry,Remote Registry,"))
+        Assert.True(IO.File.Exists(IO.Path.Combine(book, "lv_GPO.csv")))
+    End Sub
+
+    <Fact>
+    Public Sub OptionsAreSavedAndTheQueryBuilderStartsFromThem()
+        OpenMainForm(True)
+        Ui.Reset()
+        Ui.Answer(New Action(Of Form)(Sub(f)
+                                          Dim o = CType(f, ManagePC.OptionsForm)
+                                          o.txt_VNCPort.Text = "5901"
+                                          o.txt_WMIQB.Text = Ui.Path("missing.exe")
+                                          o.chk_CodecsScan.Checked = False
+                                          o.btn_OptionsOK.PerformClick()
+                                      End Sub))
+        Ui.Run(Sub() Form.OptionsToolStripMenuItem.PerformClick())
+        Assert.Equal(5901, Settings.VNCPort)
+        Assert.False(Settings.ScanCodecs)
+        Ui.Run(Sub() Form.tsmi_WQB.PerformClick())
+        Assert.Contains(Ui.Messages, Function(m) m.StartsWith("Could not find WMI Query Builder at specified location"))
+        Settings.WMIQBLoc = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MenuTests).Assembly.Location), "..", "..", "..", "stubs", "programs", "WMI Query Builder.exe")
+        Ui.Run(Sub() Form.tsmi_WQB.PerformClick())
+        Assert.True(ToolTests.Recorded("WMI Query Builder.exe " & IO.Path.GetDirectoryName(GetType(MenuTests).Assembly.Location) & "/xunit.console.exe"))
+        Settings.ScanCodecs = True
+    End Sub
+
+    <Fact>
+    Public Sub ATabWhoseScanIsOffIsFilledWhenOpened()
+        Settings.ScanCodecs = False
+        Try
+            OpenMainForm(True)
+            Assert.Empty(Rows(Function(f) f.lv_Codecs))
+            Ui.Run(Sub() ShowList(Form.lv_Codecs))
+            Assert.Contains("msadp32.acm", Names(Function(f) f.lv_Codecs))
+        Finally
+            Settings.ScanCodecs = True
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheCopyright()
+        OpenMainForm(True)
+        Ui.Reset()
+        Ui.Run(Sub() Form.tsmi_About.PerformClick())
+        ' Under the test runner the product and copyright are the runner's, the entry assembly's.
+        Assert.Contains("Copyright", Ui.Messages.Single())
+    End Sub
+
+    <Fact>
+    Public Sub WakeOnLanSendsTheMagicPacketForTheMacAddressTheDhcpServerHolds()
+        Settings.DHCPServer = "127.0.0.1"
+        Settings.WakeOnLanAddress = "127.0.0.1"
+        Using listener As New Net.Sockets.UdpClient(New Net.IPEndPoint(Net.IPAddress.Loopback, 9))
+            listener.Client.ReceiveTimeout = 10000
+            Ui.Run(Sub() ManagePC.Non_Form_Routines.TryWakeOnLan("PC045"))
+            Dim from As Net.IPEndPoint = Nothing
+            Dim packet As Byte() = Nothing
+            Try
+                packet = listener.Receive(from)
+            Catch ex As Net.Sockets.SocketException
+                Assert.True(False, "No packet; messages: " & String.Join(" / ", Ui.Messages))
+            End Try
+            Assert.Equal(102, packet.Length)
+            Assert.Equal({&HFF, &HFF, &HFF, &HFF, &HFF, &HFF, &H0, &H1A, &HA0, &H3C, &H4D, &H45}, packet.Take(12).Select(Function(b) CInt(b)).ToArray())
+        End Using
+    End Sub
+
+End Class
