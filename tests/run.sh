@@ -10,13 +10,12 @@ dotnet build tests/ManagePC.Tests.vbproj -nologo -v q
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 scratch=$(mktemp -d)
 out="$scratch/out.txt"
-# A display of the run's own, so that no other X server's cookie or leftovers get in the way.
-display=90
-while [ -e "/tmp/.X$display-lock" ] || [ -e "/tmp/.X11-unix/X$display" ]; do display=$((display + 1)); done
-Xvfb ":$display" -screen 0 1280x800x24 -nolisten tcp >"$scratch/xvfb.log" 2>&1 &
+# A display of the run's own: Xvfb picks a free one and writes its number once it accepts clients.
+Xvfb -displayfd 3 -screen 0 1280x800x24 -nolisten tcp 3>"$scratch/display" >"$scratch/xvfb.log" 2>&1 &
 xvfb=$!
 trap 'kill $xvfb 2>/dev/null || true' EXIT
-for _ in $(seq 50); do [ -e "/tmp/.X11-unix/X$display" ] && break; sleep 0.1; done
+for _ in $(seq 100); do [ -s "$scratch/display" ] && break; sleep 0.1; done
+display=$(tr -d '[:space:]' < "$scratch/display")
 # The runner sits beside the tests, so that the program finds its stylesheets beside "its" executable.
 cp "$(dirname "$runner")"/xunit.* tests/bin/Debug/
 set +e
