@@ -110,4 +110,19 @@ Public Class DomainTests
         Assert.Contains("Name|LOCALHOST", Rows(Function(f) f.lv_Summary))
     End Sub
 
+    <Fact>
+    Public Sub AComputerIsFoundBelowTheRightClickedOUAndScanned()
+        Ui.Reset()
+        OpenMainForm(False)
+        Browse("Workstations", MouseButtons.Right)
+        Ui.Answer(New Action(Of Form)(Sub(f)
+                                          Dim boxes = f.Controls.Cast(Of Control)().SelectMany(Function(c) c.Controls.Cast(Of Control)().Concat({c}))
+                                          boxes.OfType(Of TextBox)().First().Text = "pc042"
+                                          boxes.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                      End Sub))
+        Ui.Run(Sub() Form.SearchToolStripMenuItem.PerformClick())
+        Assert.Equal("CN=PC042,OU=Accounts,OU=Workstations,DC=corp,DC=example", Ui.Run(Function() Form.ComputerBeingScannedLDAPPath))
+        Assert.Contains("Description|Accounts office, desk 4", Rows(Function(f) f.lv_Summary))
+    End Sub
+
 End Class

@@ -99,4 +99,61 @@ Public Class MenuTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AnOutdatedVersionIsOfferedForDownloadThroughTheProxy()
+        ' The proxy from the options is a local listener that answers every request with a newer version.
+        Dim proxy As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        proxy.Start()
+        Dim request As String = Nothing
+        Dim serving = Threading.Tasks.Task.Run(Sub()
+                                                   Using client = proxy.AcceptTcpClient(), stream = client.GetStream()
+                                                       Dim buffer(4095) As Byte
+                                                       request = Text.Encoding.ASCII.GetString(buffer, 0, stream.Read(buffer, 0, buffer.Length))
+                                                       Dim reply = Text.Encoding.ASCII.GetBytes("HTTP/1.0 200 OK" & vbCrLf & "Content-Length: 5" & vbCrLf & vbCrLf & "9.9.9")
+                                                       stream.Write(reply, 0, reply.Length)
+                                                   End Using
+                                               End Sub)
+        Settings.UseProxy = True
+        Settings.Proxy = "127.0.0.1"
+        Settings.ProxyPort = CType(proxy.LocalEndpoint, Net.IPEndPoint).Port
+        Try
+            OpenMainForm(True)
+            Ui.Reset()
+            Ui.Run(Sub() Form.CheckForUpdatesToolStripMenuItem.PerformClick())
+            Assert.True(serving.Wait(10000))
+            Assert.StartsWith("GET http://updates.example/downloads/version.txt", request)
+            Assert.Contains("You appear to have an outdated version of this software.  Do you want to download the new version?", Ui.Messages)
+        Finally
+            Settings.UseProxy = False
+            proxy.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ACustomActionDefinedInTheDialogRunsFromTheMenu()
+        OpenMainForm(True)
+        Ui.Reset()
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(Ui.Run(Function() Form.CustomActionXMLFile).Replace("\", "/")))
+        Ui.Answer(New Action(Of Form)(Sub(f)
+                                          Dim manage = CType(f, ManagePC.ManageCustomActions)
+                                          manage.btn_NewAction.PerformClick()
+                                          manage.btn_OK.PerformClick()
+                                      End Sub),
+                  New Action(Of Form)(Sub(f)
+                                          Dim action = CType(f, ManagePC.New_Custom_Action)
+                                          action.txt_CAName.Text = "Registry of this PC"
+                                          action.txt_CACommandLine.Text = "regedit.exe"
+                                          action.txt_Arguments.Text = "/m"
+                                          action.radio_Local.Checked = True
+                                          action.btn_OK.PerformClick()
+                                      End Sub))
+        Ui.Run(Sub() Form.ManageCustomActionsToolStripMenuItem.PerformClick())
+        Assert.Contains("Custom Action created succesfully", Ui.Messages)
+        Ui.Run(Sub()
+                   Dim customActions = Form.cms_Management.Items.OfType(Of ToolStripMenuItem)().Last(Function(i) i.Text = "Custom actions")
+                   customActions.DropDownItems.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Registry of this PC").PerformClick()
+               End Sub)
+        Assert.True(ToolTests.Recorded("regedit.exe /m"))
+    End Sub
+
 End Class

@@ -127,7 +127,7 @@ Public NotInheritable Class Ui
                 End SyncLock
                 Dim buttons = CType(t.GetField("buttons", flags).GetValue(f), Button()).Where(Function(b) b IsNot Nothing).ToList()
                 Dim wanted = If(TypeOf reply Is DialogResult, CType(reply, DialogResult), DialogResult.No)
-                Dim button = If(buttons.FirstOrDefault(Function(b) b.DialogResult = wanted), buttons.First())
+                Dim button = If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", String.Empty) = wanted.ToString), buttons.First())
                 f.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
             ElseIf TypeOf reply Is Action(Of Form) Then
                 Dim handler = CType(reply, Action(Of Form))
