@@ -54,7 +54,9 @@ Partial Public Class NewMainForm
             lv_Summary.BeginUpdate()
 
             Dim lvg As ListViewGroup = ListViewHandler.CreateGroup("Computer", lv_Summary)
-            For Each mo As ManagementObject In WW.SummaryInfo
+            ' Win32_ComputerSystem is read once and serves the Computer and Memory groups.
+            Dim computerSystem As ManagementObjectCollection = WW.SummaryInfo
+            For Each mo As ManagementObject In computerSystem
                 AddListViewItem(lv_Summary, "ico_computer", lvg, "Name", CStr(mo("Name")))
                 AddListViewItem(lv_Summary, "ico_computer", lvg, "Manufacturer", CStr(mo("Manufacturer")))
                 AddListViewItem(lv_Summary, "ico_computer", lvg, "Model", CStr(mo("Model")))
@@ -89,7 +91,7 @@ Partial Public Class NewMainForm
             Next
 
             lvg = ListViewHandler.CreateGroup("Memory", lv_Summary)
-            For Each mo As ManagementObject In WW.SummaryInfo
+            For Each mo As ManagementObject In computerSystem
                 AddListViewItem(lv_Summary, "ico_ram", lvg, "Total Memory", GB(mo("TotalPhysicalMemory")))
             Next
             For Each mo As ManagementObject In WW.AvailableMemoryInfo
