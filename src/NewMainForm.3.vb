@@ -250,6 +250,7 @@ Partial Public Class NewMainForm
                 'If its been run in silent mode and nothing could be done, then must close since the window will not
                 'be displayed
                 Application.Exit()
+                Exit Sub
             Else
                 Me.StartPosition = FormStartPosition.CenterScreen
                 Me.Activate()
@@ -267,6 +268,8 @@ Partial Public Class NewMainForm
     End Sub
 
     Private Sub NewMainform_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
+        ' Mono raises Shown also for a form that its Load closed, as silent mode does.
+        If Me.IsDisposed Then Exit Sub
         'Check if the application has been properly configured, by checking a property on the settings object
         With My.Settings
             If Not .AppConfigured Then

@@ -242,7 +242,7 @@ Partial Public Class NewMainForm
 
     Private Sub ViewErrorLogToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ViewErrorLogToolStripMenuItem.Click
         Try
-            Process.Start(My.Settings.LogFileFolder & "\" & My.Settings.LogFileName)
+            OpenTarget(My.Settings.LogFileFolder & "\" & My.Settings.LogFileName)
         Catch ex As Exception
             ShowError(ex)
         End Try
@@ -261,7 +261,7 @@ Partial Public Class NewMainForm
             {ManagePCToolStripMenuItem, "http://updates.example/"},
             {UtilsrctrlxToolStripMenuItem, "http://www.welsaza.com/"},
             {TaskSchedulerClassToolStripMenuItem, "https://github.com/dahall/TaskScheduler"}}
-        Process.Start(links(sender))
+        OpenTarget(links(sender))
     End Sub
 
     Private Sub tsmi_About_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmi_About.Click

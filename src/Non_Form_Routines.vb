@@ -141,7 +141,7 @@ Partial Public NotInheritable Class Non_Form_Routines
         If RD_ValueToGet = 1 Then
             If ConfirmAction("Remote Desktop appears to be disabled on the remote machine.  Do you wish to enable it?") = DialogResult.Yes Then
                 Try
-                    RDR.SetValue(RegHive.HKEY_LOCAL_MACHINE, RD_RegistryKey, "fDenyTSConnections", 0)
+                    RDR.SetValue(RegHive.HKEY_LOCAL_MACHINE, RD_RegistryKey, "fDenyTsConnections", 0)
                 Catch ex As Exception
                     ShowError(ex)
                 End Try
@@ -171,7 +171,7 @@ Partial Public NotInheritable Class Non_Form_Routines
 
             If osVersion >= 6 Then
                 If User.ToUpper = "PUBLIC" Then
-                    filePath = NewMainForm.ComputerBeingScanned & "\" & NewMainForm.RemoteSystemDrive.Replace(":", "$") & "\ProgramData\Microsoft\Windows\Start Menu\Programs\Startup"
+                    filePath = NewMainForm.ComputerBeingScanned & "\" & NewMainForm.RemoteSystemDrive.Replace(":", "$") & "\ProgramData\Microsoft\Windows\Start Menu\Programs\Startup" & "\"
                 Else
                     ' User must hold "DOMAIN\name". Split(1) takes the name part, and a value with
                     ' no backslash throws IndexOutOfRangeException here.
@@ -339,7 +339,7 @@ Partial Public NotInheritable Class Non_Form_Routines
                 ' including a trailing newline, is treated as an outdated version.
                 If Not sr.ReadToEnd.Equals(Application.ProductVersion) Then
                     If ConfirmAction("You appear to have an outdated version of this software.  Do you want to download the new version?") = DialogResult.Yes Then
-                        Process.Start("http://updates.example/downloads/")
+                        OpenTarget("http://updates.example/downloads/")
                         Application.Exit()
                     End If
                 End If
@@ -458,7 +458,7 @@ Partial Public NotInheritable Class Non_Form_Routines
                                     ' The stylesheets must sit beside the executable.
                                     xsl.Load(Application.StartupPath & "\XML-HTML.xslt")
                                     xsl.Transform(XMLFile, .FileName)
-                                    Process.Start(.FileName)
+                                    OpenTarget(.FileName)
                                 Catch ex As Exception
                                     ShowError(ex)
                                 End Try
@@ -472,7 +472,7 @@ Partial Public NotInheritable Class Non_Form_Routines
                                 Try
                                     xsl.Load(Application.StartupPath & "\XML-RTF.xslt")
                                     xsl.Transform(XMLFile, .FileName)
-                                    Process.Start(.FileName)
+                                    OpenTarget(.FileName)
                                 Catch ex As Exception
                                     ShowError(ex)
                                 End Try
@@ -669,8 +669,19 @@ Partial Public NotInheritable Class Non_Form_Routines
     End Sub
     Public Shared Sub GoogleSomething(ByVal searchstring As String)
         ' Needed because of some weird character thing going on
-        Process.Start("http://www.google.com/search?hl=en&q=" & searchstring & "&btnG=Google+Search&meta=")
+        OpenTarget("http://www.google.com/search?hl=en&q=" & searchstring & "&btnG=Google+Search&meta=")
 
+    End Sub
+    ''' <summary>
+    ''' Opens a URL or document as Process.Start does. Mono's shell execute fails before it reaches
+    ''' the desktop's opener, so there the same target goes to xdg-open.
+    ''' </summary>
+    Public Shared Sub OpenTarget(ByVal target As String)
+        Try
+            Process.Start(target)
+        Catch ex As Win32Exception When Type.GetType("Mono.Runtime") IsNot Nothing
+            Process.Start("xdg-open", """" & target & """")
+        End Try
     End Sub
     Public Shared Sub GetOtherData()
         ' Get other Data

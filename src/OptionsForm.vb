@@ -395,7 +395,7 @@ Public Class OptionsForm
     End Sub
     Private Sub rtb_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkClickedEventArgs)
 
-        System.Diagnostics.Process.Start(e.LinkText)
+        OpenTarget(e.LinkText)
 
     End Sub
 

@@ -180,7 +180,8 @@ Public Class RemoteRegistry
             Try
                 Dim indx As Integer
                 For indx = 0 To sNames.Length - 1
-                    If sNames(indx) = sValueName Then
+                    ' Registry names are compared without regard to case, as Windows compares them.
+                    If String.Equals(sNames(indx), sValueName, StringComparison.OrdinalIgnoreCase) Then
                         ' Types is index-aligned with sNames.
                         retVal = Types(indx)
                         Exit For

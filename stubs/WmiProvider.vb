@@ -13,8 +13,17 @@ Namespace ManagePC.Stubs
 
         Friend Shared Function Instances(ByVal data As XElement, ByVal className As String) As IEnumerable(Of XElement)
             Dim found = data.Elements().Where(Function(e) String.Equals(e.Name.LocalName, className, StringComparison.OrdinalIgnoreCase))
-            If className.Equals("Win32_StartupCommand", StringComparison.OrdinalIgnoreCase) Then found = found.Concat(RunKeyCommands(data))
+            If className.Equals("Win32_StartupCommand", StringComparison.OrdinalIgnoreCase) Then found = found.Where(Function(c) InStartupFolder(data, c)).Concat(RunKeyCommands(data))
             Return found
+        End Function
+
+        ''' <summary>As on Windows, a Startup-folder entry is listed while its file is in that folder on the machine's drive.</summary>
+        Private Shared Function InStartupFolder(ByVal machine As XElement, ByVal command As XElement) As Boolean
+            If Not String.Equals(CStr(command.Attribute("Location")), "Startup", StringComparison.OrdinalIgnoreCase) Then Return True
+            Dim user = CStr(command.Attribute("User"))
+            Dim folder = If(user.Equals("Public", StringComparison.OrdinalIgnoreCase), "C:\ProgramData", "C:\Users\" & user.Substring(user.IndexOf("\"c) + 1) & "\Appdata\Roaming")
+            Dim name = CStr(machine.Element("Win32_ComputerSystem").Attribute("Name"))
+            Return IO.File.Exists(DrivePath(name, folder & "\Microsoft\Windows\Start Menu\Programs\Startup\" & CStr(command.Attribute("Command"))))
         End Function
 
         ''' <summary>As on Windows, the values of the Run keys are startup commands too.</summary>

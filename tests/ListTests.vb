@@ -71,6 +71,25 @@ Public Class ListTests
     End Sub
 
     <Fact>
+    Public Sub DeletingStartupFolderEntriesRemovesTheirFilesFromTheShare()
+        ScanPC042()
+        Ui.Answer(DialogResult.Yes, DialogResult.Yes)
+        ClickOn(Function(f) f.lv_Startup, "OneNote 2010 Screen Clipper and Launcher", Function(f) f.DeleteToolStripMenuItem1)
+        ClickOn(Function(f) f.lv_Startup, "Adobe Reader Speed Launch", Function(f) f.DeleteToolStripMenuItem1)
+        Dim startup = Names(Function(f) f.lv_Startup)
+        Assert.DoesNotContain("OneNote 2010 Screen Clipper and Launcher", startup)
+        Assert.DoesNotContain("Adobe Reader Speed Launch", startup)
+        Assert.Empty(IO.Directory.GetFiles(Ui.Path("stubdata/drives/PC042/C"), "*.lnk", IO.SearchOption.AllDirectories))
+    End Sub
+
+    <Fact>
+    Public Sub AServiceIsLookedUpOnTheWeb()
+        ScanPC042()
+        ClickOn(Function(f) f.lv_Services, "Spooler", Function(f) f.GoogleServiceToolStripMenuItem)
+        Assert.True(ToolTests.Recorded("xdg-open http://www.google.com/search?hl=en&q=Spooler&btnG=Google+Search&meta="))
+    End Sub
+
+    <Fact>
     Public Sub ColumnClicksSortNumbersAsNumbersBothWays()
         ScanPC042()
         Ui.Run(Sub() ShowList(Form.lv_Processes))

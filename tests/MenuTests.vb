@@ -23,6 +23,7 @@ Public Class MenuTests
         Dim html = IO.File.ReadAllText(Ui.Path("PC042.html"))
         Assert.Contains("<h2>Time Zone</h2>", html)
         Assert.Contains("<td>RemoteRegistry</td>", html)
+        Assert.True(ToolTests.Recorded("xdg-open " & Ui.Path("PC042.html")))
         Ui.Answer(SaveAs("PC042.rtf"))
         Ui.Run(Sub() Form.RTFReportToolStripMenuItem.PerformClick())
         Dim rtf = IO.File.ReadAllText(Ui.Path("PC042.rtf"))
@@ -50,6 +51,9 @@ Public Class MenuTests
         Ui.Run(Sub() Form.OptionsToolStripMenuItem.PerformClick())
         Assert.Equal(5901, Settings.VNCPort)
         Assert.False(Settings.ScanCodecs)
+        ' As the next start reads them: what was saved, and the defaults that nothing changed.
+        Dim saved As New ManagePC.My.MySettings()
+        Assert.Equal({"5901", "False", "True", "ManagePC.log", "127.0.0.1"}, {saved.VNCPort.ToString(), saved.ScanCodecs.ToString(), saved.AppConfigured.ToString(), saved.LogFileName, saved.WakeOnLanAddress})
         Ui.Run(Sub() Form.tsmi_WQB.PerformClick())
         Assert.Contains(Ui.Messages, Function(m) m.StartsWith("Could not find WMI Query Builder at specified location"))
         Settings.WMIQBLoc = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MenuTests).Assembly.Location), "..", "..", "..", "stubs", "programs", "WMI Query Builder.exe")
@@ -127,6 +131,22 @@ Public Class MenuTests
             Settings.UseProxy = False
             proxy.Stop()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnOutdatedVersionOnTheUpdateServerIsOffered()
+        OpenMainForm(True)
+        Ui.Reset()
+        Ui.Run(Sub() Form.CheckForUpdatesToolStripMenuItem.PerformClick())
+        Assert.Contains("You appear to have an outdated version of this software.  Do you want to download the new version?", Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub HelpOpensTheHelpFileInTheViewer()
+        OpenMainForm(True)
+        Ui.Run(Sub() Form.tsmi_Help.PerformClick())
+        Assert.True(ToolTests.Recorded("chmsee ./ManagePC.chm"))
+        Assert.True(IO.File.Exists("ManagePC.chm"))
     End Sub
 
     <Fact>

@@ -2,16 +2,21 @@
 <Collection("UI")>
 Public Class StartTests
 
-    <Fact>
-    Public Sub RunLocalStartsWithTheSummaryOfThisMachine()
-        Dim folder = Ui.Path("start")
+    ''' <summary>Starts ManagePC.exe in a folder of its own, which is also its HOME.</summary>
+    Private Shared Function Start(ByVal folder As String, ByVal arguments As String) As Process
         IO.Directory.CreateDirectory(folder)
         Dim exe = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(StartTests).Assembly.Location), "ManagePC.exe")
-        Dim start As New ProcessStartInfo("mono", """" & exe & """ /runlocal") With {.WorkingDirectory = folder, .UseShellExecute = False}
-        start.EnvironmentVariables("HOME") = folder
+        Dim info As New ProcessStartInfo("mono", """" & exe & """ " & arguments) With {.WorkingDirectory = folder, .UseShellExecute = False}
+        info.EnvironmentVariables("HOME") = folder
+        Return Process.Start(info)
+    End Function
+
+    <Fact>
+    Public Sub RunLocalStartsWithTheSplashAndTheSummaryOfThisMachine()
+        Dim folder = Ui.Path("start")
         Dim saved = IO.Path.Combine(folder, "XML", "comp_" & Environment.MachineName.ToUpper & ".xml")
         Dim scan As String = String.Empty
-        Using program = Process.Start(start)
+        Using program = Start(folder, "/runlocal")
             ' Not yet configured, the program then waits on its first-run question; the scan is saved before it.
             For i = 1 To 600
                 Threading.Thread.Sleep(100)
@@ -22,6 +27,16 @@ Public Class StartTests
         End Using
         Assert.Contains("<Column1>Name</Column1>" & vbLf & "    <Column2>LOCALHOST</Column2>", scan.Replace(vbCrLf, vbLf))
         Assert.Contains("<Column2>Microsoft Windows 7 Professional</Column2>", scan)
+    End Sub
+
+    <Fact>
+    Public Sub ASilentScanSavesTheMachineAndEnds()
+        Dim folder = Ui.Path("silent")
+        Using program = Start(folder, "/name PC042 /silent")
+            If Not program.WaitForExit(60000) Then program.Kill()
+            Assert.True(program.HasExited AndAlso program.ExitCode = 0)
+        End Using
+        Assert.Contains("<Column2>PC042</Column2>", IO.File.ReadAllText(IO.Path.Combine(folder, "XML", "comp_PC042.xml")))
     End Sub
 
 End Class

@@ -45,6 +45,17 @@ Public Class ToolTests
     End Sub
 
     <Fact>
+    Public Sub RemoteAssistanceIsOfferedToTheMachine()
+        ScanPC042()
+        Click(Function(f) f.btn_RemoteAssist)
+        If Environment.OSVersion.Version.Major <= 5 Then
+            Assert.True(Recorded("cmd.exe /c start hcp://CN=Microsoft%20Corporation,L=Redmond,S=Washington,C=US/Remote%20Assistance/Escalation/unsolicited/unsolicitedrcui.htm"))
+        Else
+            Assert.True(Recorded("msra.exe /offerRA PC042"))
+        End If
+    End Sub
+
+    <Fact>
     Public Sub TheVncViewerStartsFromItsSettingOrIsReportedMissing()
         ScanPC042()
         Settings.VNCEXELocation = IO.Path.Combine(Programs, "no-such-viewer.exe")
@@ -124,6 +135,10 @@ Public Class ToolTests
         Assert.True(Recorded("EXPLORER.EXE \\PC042\c$"))
         Click(Function(f) f.AllToolStripMenuItem)
         Assert.True(IO.File.Exists(Ui.Path("stubdata/drives/PC042/C/Security.evt")))
+        ' A second export replaces the first.
+        IO.File.WriteAllText(Ui.Path("stubdata/drives/PC042/C/System.evt"), "old")
+        Click(Function(f) f.SystemToolStripMenuItem)
+        Assert.Contains("The Event log service was started.", IO.File.ReadAllText(Ui.Path("stubdata/drives/PC042/C/System.evt")))
     End Sub
 
     <Fact>

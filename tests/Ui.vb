@@ -17,13 +17,15 @@ Public NotInheritable Class Ui
     End Sub
 
     Shared Sub New()
-        ' Each run works on its own copy of the stand-in data, since the program changes it.
+        ' Each run works on its own copy of the stand-in data, since the program changes it, and the
+        ' machines' admin shares lead into that copy.
         Dim source = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Ui).Assembly.Location), "stubdata")
-        For Each f In IO.Directory.GetFiles(source)
-            IO.Directory.CreateDirectory(Path("stubdata"))
-            IO.File.Copy(f, IO.Path.Combine(Path("stubdata"), IO.Path.GetFileName(f)))
+        For Each f In IO.Directory.GetFiles(source, "*", IO.SearchOption.AllDirectories)
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(Path("stubdata" & f.Substring(source.Length))))
+            IO.File.Copy(f, Path("stubdata" & f.Substring(source.Length)))
         Next
         Environment.SetEnvironmentVariable("MANAGEPC_STUBDATA", Path("stubdata"))
+        Diagnostics.Process.Start("bash", """" & IO.Path.Combine(source, "..", "..", "..", "..", "stubs", "shares.sh") & """").WaitForExit()
         With ManagePC.My.MySettings.Default
             .LogFileFolder = Path("log")
             .XMLFileFolder = Path("XML")
