@@ -21,8 +21,9 @@ Public NotInheritable Class Ui
         ' machines' admin shares lead into that copy.
         Dim source = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Ui).Assembly.Location), "stubdata")
         For Each f In IO.Directory.GetFiles(source, "*", IO.SearchOption.AllDirectories)
-            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(Path("stubdata" & f.Substring(source.Length))))
-            IO.File.Copy(f, Path("stubdata" & f.Substring(source.Length)))
+            Dim target = Path("stubdata" & f.Substring(source.Length))
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(target))
+            IO.File.Copy(f, target)
         Next
         Environment.SetEnvironmentVariable("MANAGEPC_STUBDATA", Path("stubdata"))
         Diagnostics.Process.Start("bash", """" & IO.Path.Combine(source, "..", "..", "..", "..", "stubs", "shares.sh") & """").WaitForExit()
