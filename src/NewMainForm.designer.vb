@@ -437,6 +437,7 @@ Partial Class NewMainForm
         '
         'ManagementToolStripMenuItem
         '
+        Me.ManagementToolStripMenuItem.DropDown = Me.cms_Management
         Me.ManagementToolStripMenuItem.Name = "ManagementToolStripMenuItem"
         Me.ManagementToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Alt Or System.Windows.Forms.Keys.M), System.Windows.Forms.Keys)
         Me.ManagementToolStripMenuItem.Size = New System.Drawing.Size(81, 20)

@@ -34,6 +34,16 @@ Public Class ToolTests
     End Sub
 
     <Fact>
+    Public Sub TheManagementMenuDropsDownTheMachineCommands()
+        ScanPC042()
+        Ui.Run(Sub()
+                   Form.ManagementToolStripMenuItem.ShowDropDown()
+                   Form.ManagementToolStripMenuItem.DropDownItems.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Launch MMC").PerformClick()
+               End Sub)
+        Assert.True(Recorded("Compmgmt.msc /computer=PC042"))
+    End Sub
+
+    <Fact>
     Public Sub RemoteDesktopIsOfferedToBeEnabledFirst()
         ScanPC042()
         Ui.Answer(DialogResult.Yes)
