@@ -36,10 +36,7 @@ Public Class ToolTests
     <Fact>
     Public Sub TheManagementMenuDropsDownTheMachineCommands()
         ScanPC042()
-        Ui.Run(Sub()
-                   Form.ManagementToolStripMenuItem.ShowDropDown()
-                   Form.ManagementToolStripMenuItem.DropDownItems.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Launch MMC").PerformClick()
-               End Sub)
+        Click(Function(f) f.ManagementToolStripMenuItem.DropDownItems.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Launch MMC"))
         Assert.True(Recorded("Compmgmt.msc /computer=PC042"))
     End Sub
 

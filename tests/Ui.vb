@@ -96,12 +96,13 @@ Public NotInheritable Class Ui
         End SyncLock
     End Sub
 
-    ''' <summary>Forgets the messages and any answers left over from an earlier test.</summary>
+    ''' <summary>Forgets the messages, any answers and the stand-in programs' log left over from an earlier test.</summary>
     Public Shared Sub Reset()
         SyncLock Replies
             Replies.Clear()
             Messages.Clear()
         End SyncLock
+        IO.File.Delete(Environment.GetEnvironmentVariable("MANAGEPC_RECORDER_LOG"))
     End Sub
 
     Private Shared Sub AnswerDialogs()
