@@ -30,6 +30,7 @@ Public NotInheritable Class ConnectionHandler
             ' Mono raises the lookup's own SocketException where .NET wraps it in a PingException.
             WriteLog(ex.Message)
         End Try
+        pingRequest.Dispose()
 
         If Not (pingResult Is Nothing) Then
 

@@ -62,7 +62,7 @@ Public NotInheritable Class ListViewHandler
                 Case "lv_software"
                     Select Case col.Column
                         Case 3
-                            .ListViewItemSorter = New ListViewItemComparer(col.Column, ListViewColumnDataType.[Date])
+                            .ListViewItemSorter = New ListViewItemComparer(col.Column, ListViewColumnDataType.String)
                         Case Else
                             .ListViewItemSorter = New ListViewItemComparer(col.Column, ListViewColumnDataType.String)
                     End Select
@@ -250,8 +250,10 @@ Public NotInheritable Class ListViewHandler
             .Header = groupname
         End With
 
-        If lv.Groups.Item(groupname) Is Nothing Then
+        If lv.Groups.Item(lvg.Name) Is Nothing Then
             lv.Groups.Add(lvg)
+        Else
+            lvg = lv.Groups.Item(lvg.Name)
         End If
         Return lvg
     End Function
@@ -288,13 +290,11 @@ Public NotInheritable Class ListViewHandler
 
                 With lvi
                     .UseItemStyleForSubItems = False
-                    ' The Try wraps the whole loop, so one cell that can't convert to String (such
-                    ' as DBNull) ends the loop for this row. The item keeps only the sub-items
-                    ' added before it.
+                    ' An empty cell (DBNull) is read back as an empty sub-item.
                     Try
                         ' The loop starts at 1 because column 0 is already the item text.
                         For col As Integer = 1 To dt.Columns.Count - 1
-                            .SubItems.Add(CType(row.Item(col), String))
+                            .SubItems.Add(row.Item(col).ToString)
                         Next
                     Catch ex As Exception
                         'do nothing.
@@ -422,6 +422,10 @@ Public NotInheritable Class ListViewHandler
         NewMainForm.ds_AllData.WriteXml(My.Settings.XMLFileFolder & "\comp_" & NewMainForm.ComputerBeingScanned & ".xml")
     End Sub
     Private Shared Sub ExportLVGroup(ByVal lv As ListView, ByVal lvg As ListViewGroup)
+        ' As in ExportLV2XML, an earlier table of the same name is replaced.
+        If NewMainForm.ds_AllData.Tables.Item(lvg.Header) IsNot Nothing Then
+            NewMainForm.ds_AllData.Tables.Remove(lvg.Header)
+        End If
         Dim dt As DataTable = NewMainForm.ds_AllData.Tables.Add(lvg.Header)
         Dim dr As DataRow
 
@@ -537,12 +541,14 @@ Public NotInheritable Class ListViewHandler
                 AddListViewItem(NewMainForm.lv_Favourites, "ico_computer", lvi_name, String.Empty)
             Next
             ' Returning here skips creating the key, since it already exists and holds values.
+            regKey.Close()
             Return
 
         Else
             ' CreateSubKey also opens an existing key. This branch runs only when there are no
             ' favourites, because the branch above returns.
-            regUser.CreateSubKey("Software\\ManagePC\\Favourites")
+            If regKey IsNot Nothing Then regKey.Close()
+            regUser.CreateSubKey("Software\\ManagePC\\Favourites").Close()
         End If
 
     End Sub

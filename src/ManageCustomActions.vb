@@ -39,7 +39,7 @@ Public Class ManageCustomActions
 
     Private Sub btn_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OK.Click
         ' While only the placeholder row is shown, the file is not written, so the placeholder
-        ' never becomes a saved action.
+        ' never becomes a saved action; a file left from deleted actions is removed.
         If NoActionsDefined = False Then
             Dim dsCustomActions As New DataSet
             ' Invariant culture keeps the written XML independent of the user's locale.
@@ -72,6 +72,8 @@ Public Class ManageCustomActions
             ' WriteXml names the root after DataSetName and each row after the table name, which
             ' gives the /CustomActions/CustomAction shape that Load reads back.
             dsCustomActions.WriteXml(NewMainForm.CustomActionXMLFile)
+        ElseIf File.Exists(NewMainForm.CustomActionXMLFile) Then
+            File.Delete(NewMainForm.CustomActionXMLFile)
         End If
         ' Setting DialogResult closes the modal dialog.
         Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -111,7 +113,7 @@ Public Class ManageCustomActions
             For Each item As ListViewItem In lv_CAItems.SelectedItems
                 lv_CAItems.Items.Remove(item)
             Next
-            ' Emptying the list restores the placeholder and the flag, so OK then skips the save.
+            ' Emptying the list restores the placeholder and the flag, so OK then removes the file.
             If lv_CAItems.Items.Count = 0 Then 'last
                 btn_ChangeCA.Enabled = False
                 btn_DeleteCA.Enabled = False
@@ -152,11 +154,12 @@ Public Class ManageCustomActions
     End Sub
 
     Private Sub lv_CAItems_ItemSelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ListViewItemSelectionChangedEventArgs) Handles lv_CAItems.ItemSelectionChanged
-        ' Change edits only SelectedItems(0), so it is disabled while several rows are selected.
+        ' Change edits only SelectedItems(0), so it is disabled while several rows are selected,
+        ' and while only the placeholder row is shown.
         If lv_CAItems.SelectedItems.Count > 1 Then
             btn_ChangeCA.Enabled = False
         Else
-            btn_ChangeCA.Enabled = True
+            btn_ChangeCA.Enabled = Not NoActionsDefined
         End If
     End Sub
 End Class

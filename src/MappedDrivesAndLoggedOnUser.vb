@@ -63,7 +63,7 @@ Public Class MappedDrivesAndLoggedOnUser
             Dim OSBeingScanned As String = NewMainForm.lv_Summary.Groups(3).Items(1).SubItems(1).Text
             ' Reads the first three characters of the version text as a number. For example,
             ' "6.1.7601" gives 6.1 and takes the XP path.
-            Dim OSVersion As Double = Convert.ToDouble(OSBeingScanned.Substring(0, 3))
+            Dim OSVersion As Double = Convert.ToDouble(OSBeingScanned.Substring(0, 3), Globalization.CultureInfo.InvariantCulture)
             If OSVersion >= 5.1 Then
                 'XP and up
                 User = GetLoggedOnUserXP()

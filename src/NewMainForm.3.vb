@@ -229,14 +229,7 @@ Partial Public Class NewMainForm
                     If DoDnsResolution(ComputerBeingScanned) = True Then
                         If CheckADForMachine(ComputerBeingScanned) = True Then
                             TryMachineScan()
-                        Else
-                            ' Exit Sub returns before the silent-mode exit, the visibility change
-                            ' and the custom actions menu below, so the form stays hidden and
-                            ' FormIsLoading stays True.
-                            Exit Sub
                         End If
-                    Else
-                        Exit Sub
                     End If
                 Case "NAME"
                     If CheckADForMachine(ComputerBeingScanned) = True Then
@@ -451,6 +444,7 @@ Partial Public Class NewMainForm
             .bln_CodecInfo = False
             .DisksInfoRetrieved = False
             .StartupItemsInfoRetrieved = False
+            .GPOInfoRetrieved = False
         End With
 
         Me.UseWaitCursor = True

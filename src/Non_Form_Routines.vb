@@ -164,8 +164,8 @@ Partial Public NotInheritable Class Non_Form_Routines
             strRegValue = lvi.SubItems(2).Text.ToUpper(Globalization.CultureInfo.CurrentCulture)
             User = lvi.SubItems(3).Text
             Dim RemoteMachine As New RemoteRegistry(NewMainForm.ComputerBeingScanned)
-            ' Only the first character of the version string is read, so "6.1" gives 6.
-            osVersion = CInt(NewMainForm.OSVersion.Substring(0, 1))
+            ' The major version is read, so "6.1" gives 6 and "10.0" gives 10.
+            osVersion = CInt(NewMainForm.OSVersion.Split("."c)(0))
             ProfilesDirectory = RemoteMachine.GetValue(RegHive.HKEY_LOCAL_MACHINE, "SOFTWARE\Microsoft\Windows NT\CurrentVersion\ProfileList", "ProfilesDirectory").ToString
             ProfilesDirectory = ProfilesDirectory.Replace("%SystemDrive%", NewMainForm.RemoteSystemDrive)
 
@@ -343,6 +343,7 @@ Partial Public NotInheritable Class Non_Form_Routines
                         Application.Exit()
                     End If
                 End If
+                sr.Close()
             End If
         End Using
 
@@ -352,7 +353,7 @@ Partial Public NotInheritable Class Non_Form_Routines
         ' Get 32 bit applications.  64bit apps will run under Wow6432Node
         SoftwareRoutines.GetSoftwareInfo("SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\", True)
 
-        Dim osVersion As Integer = CInt(NewMainForm.OSVersion.Substring(0, 1))
+        Dim osVersion As Integer = CInt(NewMainForm.OSVersion.Split("."c)(0))
         ' The Wow6432Node key is read only for OS version 6 and above.
         If osVersion >= 6 Then
             ' Added WOW6432 key because installed apps are listed in here
@@ -541,6 +542,7 @@ Partial Public NotInheritable Class Non_Form_Routines
             WriteLog(NewMainForm.ComputerBeingScanned & " was found in AD")
 
         End If
+        src.Dispose()
         Return found
 
     End Function
@@ -710,24 +712,21 @@ Partial Public NotInheritable Class Non_Form_Routines
         Catch ex As Exception
             ShowError(ex)
         End Try
-        ' When the key has to be created, this call neither stores the favourite nor refreshes the
-        ' list.
         If RegKey Is Nothing Then
             ' Try and create the Key. If this is done within the first try/catch, it disguises the fact that the
             ' value could not be added to the main registry hive.
             RegKey = RegRoot.CreateSubKey("Software\\ManagePC\\Favourites")
-        Else
-            ' This should have already been tested and added to the dictionary (if it meets the criteria) immediately before AddToFavourites() is callled
-            Try
-                ' A computer missing from LdapPathDictionary throws KeyNotFoundException here,
-                ' which is caught and shown to the user.
-                RegKey.SetValue(NewMainForm.ComputerBeingScanned, NewMainForm.LdapPathDictionary(NewMainForm.ComputerBeingScanned))
-                RegKey.Close()
-            Catch ex As Exception
-                ShowError(ex)
-            End Try
-            ListViewHandler.GetFavourites()
         End If
+        ' This should have already been tested and added to the dictionary (if it meets the criteria) immediately before AddToFavourites() is callled
+        Try
+            ' A computer missing from LdapPathDictionary throws KeyNotFoundException here,
+            ' which is caught and shown to the user.
+            RegKey.SetValue(NewMainForm.ComputerBeingScanned, NewMainForm.LdapPathDictionary(NewMainForm.ComputerBeingScanned))
+            RegKey.Close()
+        Catch ex As Exception
+            ShowError(ex)
+        End Try
+        ListViewHandler.GetFavourites()
         RegRoot = Nothing
     End Sub
     Public Shared Sub DeleteFavourite(ByVal fav As String)
@@ -735,6 +734,7 @@ Partial Public NotInheritable Class Non_Form_Routines
         Regkey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\ManagePC\\Favourites", True)
         ' DeleteValue throws if no value with this name exists.
         Regkey.DeleteValue(fav)
+        Regkey.Close()
         ListViewHandler.GetFavourites()
     End Sub
 
@@ -890,7 +890,7 @@ Partial Public NotInheritable Class Non_Form_Routines
         If Non_Form_Routines.ConfirmAction("Are you sure you wish to synchronise descriptions?") = Windows.Forms.DialogResult.Yes Then
             Select Case direction.ToUpper(Globalization.CultureInfo.CurrentCulture)
                 Case "TO AD"
-                    Dim de As New System.DirectoryServices.DirectoryEntry("LDAP:\\" & NewMainForm.ComputerBeingScannedLDAPPath)
+                    Dim de As New System.DirectoryServices.DirectoryEntry("LDAP://" & NewMainForm.ComputerBeingScannedLDAPPath)
                     ' The AD description is written only when the attribute already exists.
                     ' Otherwise nothing changes.
                     If de.Properties.Contains("Description") Then

@@ -399,10 +399,9 @@ Public Class OptionsForm
 
     End Sub
 
-    Private Sub tb_WMI_ID_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles tb_WMI_ID.KeyDown
+    Private Sub tb_WMI_ID_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles tb_WMI_ID.KeyUp
 
-        ' KeyDown fires before the key changes Text, so the check sees the ID as it was before
-        ' this keystroke.
+        ' KeyUp fires after the key has changed Text, so the check sees the ID as typed.
         If String.IsNullOrEmpty(tb_WMI_ID.Text) Then chk_localaccount.Enabled = False Else chk_localaccount.Enabled = True
 
     End Sub

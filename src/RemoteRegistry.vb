@@ -107,8 +107,8 @@ Public Class RemoteRegistry
     ''' </summary>
     Public Sub SetValue(ByVal hDefKey As RegHive, ByVal sSubKeyName As String, ByVal sValueName As String, ByVal value As Object)
         Dim regValueType As RegType = GetValueType(mc, hDefKey, sSubKeyName, sValueName)
-        ' Parameters from SetStringValue are reused; only the value field is set per type.
-        Dim mparams As System.Management.ManagementBaseObject = mc.GetMethodParameters("SetStringValue")
+        ' The DWORD and binary setters have their own parameters; the string setters share SetStringValue's.
+        Dim mparams As System.Management.ManagementBaseObject = mc.GetMethodParameters(If(regValueType = RegType.REG_DWORD, "SetDWORDValue", If(regValueType = RegType.REG_BINARY, "SetBinaryValue", "SetStringValue")))
         mparams("hDefKey") = hDefKey
         mparams("sSubKeyName") = sSubKeyName
         mparams("sValueName") = sValueName

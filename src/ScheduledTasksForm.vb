@@ -13,10 +13,6 @@ Public Class ScheduledTasksForm
     ''' Set only by the Create*Task subs. Registration runs only when it is True.
     ''' </summary>
     Dim bln_taskConfigured As Boolean
-    ''' <summary>
-    ''' Only the Checked branch below sets this, so once True it stays True for later tasks created
-    ''' from the same form.
-    ''' </summary>
     Dim bln_DeleteWhenDone As Boolean
     Dim bln_DontStartIfOnBatteries As Boolean
     Dim bln_KillIfGoingOnBatteries As Boolean
@@ -26,9 +22,6 @@ Public Class ScheduledTasksForm
     Dim bln_RunOnlyIfDocked As Boolean
     Dim bln_SystemRequired As Boolean
     Dim bln_RestartOnIdleResume As Boolean
-    ''' <summary>
-    ''' Like bln_DeleteWhenDone, this is only ever set to True here.
-    ''' </summary>
     Dim bln_StartOnlyIfIdle As Boolean
 
 
@@ -85,6 +78,7 @@ Public Class ScheduledTasksForm
             ts = New TaskService(NewMainForm.ComputerBeingScanned)
         Catch ex As Exception
             ShowError(ex.Message)
+            If user IsNot Nothing Then user.EndImpersonation()
             Exit Sub
         End Try
         ' Exiting on a validation failure below just drops this definition; nothing has been
@@ -99,6 +93,8 @@ Public Class ScheduledTasksForm
         If String.IsNullOrEmpty(txt_Description.Text) Or String.IsNullOrEmpty(txt_CommandToRun.Text) Then
             MessageBox.Show("You must enter something in the Task Description AND Task Command fields.", "Incomplete configuration", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             txt_Description.Focus()
+            ts.Dispose()
+            If user IsNot Nothing Then user.EndImpersonation()
             Exit Sub
         End If
 
@@ -119,6 +115,8 @@ Public Class ScheduledTasksForm
                 ' below catches it.
                 MessageBox.Show("You must enter a user account and password for the Scheduled Task.", "Incomplete account information", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 tc_TaskSettings.SelectedTab = tp_Accountsetting
+                ts.Dispose()
+                If user IsNot Nothing Then user.EndImpersonation()
                 Exit Sub
             End If
 
@@ -126,6 +124,8 @@ Public Class ScheduledTasksForm
             If txt_Password.Text <> txt_PasswordConfirm.Text Then
                 MessageBox.Show("The passwords do not match.", "Password confirmation error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 tc_TaskSettings.SelectedTab = tp_Accountsetting
+                ts.Dispose()
+                If user IsNot Nothing Then user.EndImpersonation()
                 Exit Sub
             End If
 
@@ -141,8 +141,8 @@ Public Class ScheduledTasksForm
 
         If chk_deleteifnotscheduled.Checked Then
             td.Settings.DeleteExpiredTaskAfter = TimeSpan.FromMinutes(1)
-            bln_DeleteWhenDone = True
         End If
+        bln_DeleteWhenDone = chk_deleteifnotscheduled.Checked
 
         td.Settings.DisallowStartIfOnBatteries = chk_NoStartOnBatteries.Checked
         bln_DontStartIfOnBatteries = chk_NoStartOnBatteries.Checked
@@ -153,7 +153,7 @@ Public Class ScheduledTasksForm
         td.Settings.RunOnlyIfNetworkAvailable = chk_RunOnlyInternet.Checked
         bln_RunIfConnectedToInternet = chk_RunOnlyInternet.Checked
 
-        td.Settings.RunOnlyIfNetworkAvailable = chk_RunIfDocked.Checked
+        ' Task Scheduler 2.0 has no docking condition, so the docked choice is only listed.
         bln_RunOnlyIfDocked = chk_RunIfDocked.Checked
 
         td.Settings.WakeToRun = chk_WakeComputer.Checked
@@ -167,13 +167,14 @@ Public Class ScheduledTasksForm
             ' Range is 1 to 999 minutes from the designer, so Int16 holds it. For example, 15
             ' gives a 15-minute idle duration.
             td.Settings.IdleSettings.IdleDuration = TimeSpan.FromMinutes(Convert.ToInt16(numUD_IdleTime.Value))
-            bln_StartOnlyIfIdle = True
+            td.Settings.IdleSettings.WaitTimeout = TimeSpan.FromMinutes(Convert.ToInt16(NumUD_WaitForIdle.Value))
         End If
+        bln_StartOnlyIfIdle = chk_OnlyifIdle.Checked
 
         bln_Interactive = chk_Interactive.Checked
         ' Minutes above 59 roll over into hours. For example, 2 hours and 90 minutes gives
         ' 03:30:00.
-        td.Settings.IdleSettings.WaitTimeout = New TimeSpan(Convert.ToInt32(NumUD_MaxHours.Value), Convert.ToInt32(NumUd_maxMinutes.Value), 0)
+        td.Settings.ExecutionTimeLimit = New TimeSpan(Convert.ToInt32(NumUD_MaxHours.Value), Convert.ToInt32(NumUd_maxMinutes.Value), 0)
 
         'Run the task command....
         WriteLog("Adding scheduled task actions")
@@ -223,22 +224,23 @@ Public Class ScheduledTasksForm
                     End If
                 End If
 
-                'Dispose of the TaskScheduler handle.
-                ts.Dispose()
+                ' Only a registered task can be read back.
+                GetScheduleTasks(td)
             Catch ex As Exception
                 ShowError(ex.Message)
             End Try
 
-            GetScheduleTasks(td)
-
-            Try
-                WriteLog("Trying to end impersonation")
-                user.EndImpersonation()
-            Catch ex As Exception
-
-            End Try
-
         End If
+
+        'Dispose of the TaskScheduler handle.
+        ts.Dispose()
+
+        Try
+            WriteLog("Trying to end impersonation")
+            user.EndImpersonation()
+        Catch ex As Exception
+
+        End Try
     End Sub
 
 #End Region
@@ -264,7 +266,7 @@ Public Class ScheduledTasksForm
         WriteLog("Creating Daily task " & t.RegistrationInfo.Description)
         Dim DailyTrigger = New DailyTrigger(1)
         With DailyTrigger
-            .StartBoundary = dtp_SchTaskStart.Value + TimeSpan.FromHours(dtp_StartTime.Value.Hour) + TimeSpan.FromMinutes(dtp_StartTime.Value.Minute)
+            .StartBoundary = dtp_SchTaskStart.Value.Date + TimeSpan.FromHours(dtp_StartTime.Value.Hour) + TimeSpan.FromMinutes(dtp_StartTime.Value.Minute)
             .DaysInterval = Convert.ToInt16(NumUD_DayInterval.Value)
             ' Enabled mirrors chk_EndDate through its handler, so it means "an end date is
             ' wanted".
@@ -289,7 +291,7 @@ Public Class ScheduledTasksForm
         ' Zero means no weekday box is checked.
         If DOW > 0 Then
             With WeeklyTrigger
-                .StartBoundary = dtp_SchTaskStart.Value + TimeSpan.FromHours(dtp_StartTime.Value.Hour) + TimeSpan.FromMinutes((dtp_StartTime.Value.Minute))
+                .StartBoundary = dtp_SchTaskStart.Value.Date + TimeSpan.FromHours(dtp_StartTime.Value.Hour) + TimeSpan.FromMinutes((dtp_StartTime.Value.Minute))
                 .DaysOfWeek = DOW
                 ' The designer limits this to 1 to 52 weeks.
                 .WeeksInterval = Convert.ToInt16(NumUD_WeekInterval.Value)
@@ -475,7 +477,7 @@ Public Class ScheduledTasksForm
     Public Sub GetScheduleTasks(ByVal SchTask As TaskDefinition)
 
         lv_Output.Items.Clear()
-        ' A fresh connection is opened because ts was disposed after registration.
+        ' A connection of its own reads the registered task back.
         Dim Schsvc As New TaskService(NewMainForm.ComputerBeingScanned)
         Dim tf2 As TaskFolder = Schsvc.RootFolder
         Dim t As Task = tf2.Tasks(SchTask.RegistrationInfo.Description)
@@ -500,7 +502,7 @@ Public Class ScheduledTasksForm
         'Start date / end date
         For Each tr As Trigger In t.Definition.Triggers
             ListViewHandler.AddListViewItem(lv_Output, "Start Date: ", tr.StartBoundary.Date.ToLongDateString)
-            If tr.EndBoundary = Date.MinValue Then
+            If tr.EndBoundary <> Date.MaxValue Then
                 ListViewHandler.AddListViewItem(lv_Output, "End Date: ", tr.EndBoundary.Date.ToLongDateString)
             End If
         Next
@@ -517,6 +519,7 @@ Public Class ScheduledTasksForm
         ListViewHandler.AddListViewItem(lv_Output, "StartOnlyIfIdle", bln_StartOnlyIfIdle.ToString)
 
         ListViewHandler.AutoSizeColumns(lv_Output)
+        Schsvc.Dispose()
 
     End Sub
 

@@ -52,6 +52,7 @@ Public Class ServicesHandler
             End Try
 
         End If
+        myService.Dispose()
 
         NewMainForm.UpdateStatusStripLabel("Ready ")
         NewMainForm.Cursor = Cursors.Default
@@ -78,6 +79,8 @@ Public Class ServicesHandler
             inParams("StartMode") = starttype
 
             Dim outParams As ManagementBaseObject = mo.InvokeMethod("ChangeStartMode", inParams, Nothing)
+            ' A nonzero ReturnValue is Win32_Service's error code, such as 2 for access denied.
+            If CUInt(outParams("ReturnValue")) <> 0 Then ShowError("Could not change the start mode of " & servicename & " to " & starttype & " (error " & outParams("ReturnValue").ToString & ")")
 
         End Using
 

@@ -163,6 +163,8 @@ Friend NotInheritable Class SoftwareRoutines
         ' The one-minute delay leaves time for registration to finish before the start time
         ' passes.
         TimeTrigger.StartBoundary = Now.AddMinutes(1)
+        ' A task that is deleted once expired needs a trigger that ends.
+        TimeTrigger.EndBoundary = TimeTrigger.StartBoundary.AddMinutes(1)
 
         ' Add the trigger to the task definition's trigger collection.
         tDef.Triggers.Add(TimeTrigger)
@@ -174,8 +176,13 @@ Friend NotInheritable Class SoftwareRoutines
             tDef.Actions.Add(New ExecAction("msiexec.exe", "/x " & FullUninstallString.Substring(FullUninstallString.IndexOf("{")), Nothing))
         Else
             WriteLog("Uninstall with native uninstaller")
-            ' The whole string is passed as the program path, with no separate arguments.
-            tDef.Actions.Add(New ExecAction(FullUninstallString, Nothing, Nothing))
+            ' A quoted program path is split from the switches after it; otherwise the whole
+            ' string is the program path.
+            If FullUninstallString.StartsWith("""") AndAlso FullUninstallString.IndexOf(""""c, 1) > 0 Then
+                tDef.Actions.Add(New ExecAction(FullUninstallString.Substring(1, FullUninstallString.IndexOf(""""c, 1) - 1), FullUninstallString.Substring(FullUninstallString.IndexOf(""""c, 1) + 1).Trim, Nothing))
+            Else
+                tDef.Actions.Add(New ExecAction(FullUninstallString, Nothing, Nothing))
+            End If
         End If
 
         WriteLog("Creating scheduled task: " & taskName)
@@ -185,16 +192,19 @@ Friend NotInheritable Class SoftwareRoutines
         ' Automatically delete the task after it has expired.
         tDef.Settings.DeleteExpiredTaskAfter = TimeSpan.FromMinutes(1)
 
-        ' Register (create) the task
-        tSvc.RootFolder.RegisterTaskDefinition(taskName, tDef)
-
-        ' Any error here is ignored, including when no impersonation was started and
-        ' appImpersonation is Nothing.
+        ' Register (create) the task; the connection and any impersonation end even when it fails.
         Try
-            WriteLog("Trying to end impersonation")
-            appImpersonation.EndImpersonation()
-        Catch ex As Exception
+            tSvc.RootFolder.RegisterTaskDefinition(taskName, tDef)
+        Finally
+            tSvc.Dispose()
+            ' Any error here is ignored, including when no impersonation was started and
+            ' appImpersonation is Nothing.
+            Try
+                WriteLog("Trying to end impersonation")
+                appImpersonation.EndImpersonation()
+            Catch ex As Exception
 
+            End Try
         End Try
 
     End Sub
@@ -219,6 +229,10 @@ Friend NotInheritable Class SoftwareRoutines
             FullUninstallString = "msiexec /x " & FullUninstallString.Substring(FullUninstallString.IndexOf("{")) & " /qn"
         Else
             FullUninstallString = QuietUninstallString
+        End If
+        If FullUninstallString = "N/A" Then
+            MessageBox.Show("This software cannot be uninstalled remotely", "Cannot uninstall", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End If
 
         WriteLog("Silently uninstalling " & name & " from " & NewMainForm.ComputerBeingScanned)

@@ -16,13 +16,13 @@ Public NotInheritable Class SplashScreen
     End Sub
 
     ''' <summary>
-    ''' Keeps stepping the bar until NewMainForm.FormIsLoading turns False. In marquee style, Value
-    ''' does not change what is drawn.
+    ''' Steps the bar once a tick while NewMainForm.FormIsLoading is True, wrapping at its maximum.
+    ''' In marquee style, Value does not change what is drawn.
     ''' </summary>
     Private Sub Timer1_Tick(sender As Object, e As System.EventArgs) Handles Timer1.Tick
-        While NewMainForm.FormIsLoading
-            Pb_Splash.Value = Pb_Splash.Value + 1
-        End While
+        If NewMainForm.FormIsLoading Then
+            Pb_Splash.Value = (Pb_Splash.Value + 1) Mod Pb_Splash.Maximum
+        End If
     End Sub
 
     Private Sub SplashScreen_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint

@@ -29,6 +29,7 @@ Public NotInheritable Class UsersAndGroupsInfo
                 ' One ListView group per local group, with its members added beneath it.
                 Dim LVG As ListViewGroup = ListViewHandler.CreateGroup(group.Name, NewMainForm.lv_UsersGroups)
                 GetUsersFromGroup(group.Name, LVG)
+                group.Dispose()
 
             Next
 
@@ -58,11 +59,13 @@ Public NotInheritable Class UsersAndGroupsInfo
                     ' Members from the scanned computer keep a bare name; others are shown as
                     ' "PARENT\name". The comparison is case-sensitive, so ComputerBeingScanned
                     ' must be upper case to match.
-                    If user.Parent.Name.ToUpper(CultureInfo.CurrentCulture).Equals(NewMainForm.ComputerBeingScanned) Then
-                        Name = user.Name
-                    Else
-                        Name = user.Parent.Name.ToUpper(CultureInfo.CurrentCulture) & "\" & user.Name
-                    End If
+                    Using parent As DirectoryEntry = user.Parent
+                        If parent.Name.ToUpper(CultureInfo.CurrentCulture).Equals(NewMainForm.ComputerBeingScanned) Then
+                            Name = user.Name
+                        Else
+                            Name = parent.Name.ToUpper(CultureInfo.CurrentCulture) & "\" & user.Name
+                        End If
+                    End Using
 
                     ' Anything other than a group is shown with the user icon.
                     Select Case user.SchemaClassName.ToUpper(CultureInfo.CurrentCulture)

@@ -123,12 +123,12 @@ Public NotInheritable Class WMIWrapper
         End Get
     End Property
     ''' <summary>
-    ''' Runs against WMIScope (root\cimv2), unlike GetGPOS, which builds a scope on the RSOP
-    ''' namespaces.
+    ''' The computer's group policies: RSOP_GPO lives only in the RSOP namespaces, so this reads
+    ''' root\rsop\computer through GetGPOS.
     ''' </summary>
     Public ReadOnly Property RSOPInfo() As ManagementObjectCollection
         Get
-            Return RunQuery("Select * from RSOP_GPO")
+            Return GetGPOS("computer")
         End Get
     End Property
 #End Region

@@ -96,7 +96,7 @@ Namespace System.DirectoryServices
     End Class
 
     ''' <summary>
-    ''' LDAP://RootDSE, LDAP://&lt;dn&gt; (also written LDAP:\\), WinNT://MACHINE, WinNT://MACHINE/name,group|user.
+    ''' LDAP://RootDSE, LDAP://&lt;dn&gt;, WinNT://MACHINE, WinNT://MACHINE/name,group|user; any other path does not bind.
     ''' </summary>
     Public Class DirectoryEntry
         Implements IDisposable
@@ -104,7 +104,7 @@ Namespace System.DirectoryServices
         Friend ReadOnly Pending As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 
         Public Sub New(ByVal path As String)
-            _path = path.Replace("LDAP:\\", "LDAP://")
+            _path = path
         End Sub
 
         ''' <summary>Wraps a member that Invoke("members") handed back.</summary>
@@ -145,6 +145,7 @@ Namespace System.DirectoryServices
                 If e Is Nothing Then Throw New Runtime.InteropServices.COMException("There is no such object on the server.", &H80072030)
                 Return e
             End If
+            If Not _path.StartsWith("WinNT://", StringComparison.OrdinalIgnoreCase) Then Throw New Runtime.InteropServices.COMException("Unknown error (0x80005000)", &H80005000)
             Dim p = WinNtParts()
             Dim machine = StubData.Machine(p(0))
             If machine Is Nothing Then Throw New Runtime.InteropServices.COMException("The network path was not found.", &H80070035)

@@ -214,9 +214,13 @@ Namespace System.Management
                 Return Nothing
             End Get
             Set(ByVal value As Object)
+                If InParameters IsNot Nothing AndAlso Not InParameters.Contains(propertyName, StringComparer.OrdinalIgnoreCase) Then Throw New ManagementException(ManagementStatus.NotFound, "Not found")
                 Values(propertyName) = value
             End Set
         End Property
+
+        ''' <summary>For a method's parameters, the names the method takes; no other can be set.</summary>
+        Friend InParameters As String()
 
         Public ReadOnly Property Properties() As PropertyDataCollection
             Get
@@ -248,7 +252,7 @@ Namespace System.Management
         End Sub
 
         Public Function GetMethodParameters(ByVal methodName As String) As ManagementBaseObject
-            Return New ManagementBaseObject()
+            Return New ManagementBaseObject() With {.InParameters = WmiProvider.InParameters(methodName)}
         End Function
 
         Public Function InvokeMethod(ByVal methodName As String, ByVal inParameters As ManagementBaseObject, ByVal options As InvokeMethodOptions) As ManagementBaseObject

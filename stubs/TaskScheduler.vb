@@ -92,6 +92,9 @@ Namespace Microsoft.Win32.TaskScheduler
         Public Function RegisterTaskDefinition(ByVal path As String, ByVal definition As TaskDefinition, ByVal createType As TaskCreation, ByVal userId As String,
                                                Optional ByVal password As String = Nothing, Optional ByVal logonType As TaskLogonType = TaskLogonType.S4U,
                                                Optional ByVal sddl As String = Nothing) As Task
+            If definition.Settings.DeleteExpiredTaskAfter > TimeSpan.Zero AndAlso definition.Triggers.All(Function(t) t.EndBoundary = DateTime.MaxValue) Then
+                Throw New Global.System.Runtime.InteropServices.COMException("The task XML contains a value which is incorrectly formatted or out of range. (Exception from HRESULT: 0x80041318)")
+            End If
             Dim existing = Tasks.Find(path)
             If existing IsNot Nothing Then
                 If (createType And TaskCreation.Update) = 0 Then Throw New ArgumentException("The task already exists.")
@@ -164,6 +167,7 @@ Namespace Microsoft.Win32.TaskScheduler
 
     Public Class TaskSettings
         Public Property DeleteExpiredTaskAfter As TimeSpan
+        Public Property ExecutionTimeLimit As TimeSpan = TimeSpan.FromHours(72)
         Public Property DisallowStartIfOnBatteries As Boolean = True
         Public Property StopIfGoingOnBatteries As Boolean = True
         Public Property RunOnlyIfNetworkAvailable As Boolean

@@ -87,6 +87,21 @@ Namespace ManagePC.Stubs
             Return If(op = "=", equal, Not equal)
         End Function
 
+        ''' <summary>The in-parameters of the methods that the program is given a parameter object for.</summary>
+        Friend Shared Function InParameters(ByVal method As String) As String()
+            Select Case method.ToUpperInvariant()
+                Case "WIN32SHUTDOWN" : Return {"Flags", "Reserved"}
+                Case "CREATE" : Return {"CommandLine", "CurrentDirectory", "ProcessStartupInformation"}
+                Case "BACKUPEVENTLOG" : Return {"ArchiveFileName"}
+                Case "CHANGESTARTMODE" : Return {"StartMode"}
+                Case "ENUMKEY", "ENUMVALUES" : Return {"hDefKey", "sSubKeyName"}
+                Case "GETSTRINGVALUE", "DELETEVALUE" : Return {"hDefKey", "sSubKeyName", "sValueName"}
+                Case "SETSTRINGVALUE", "SETEXPANDEDSTRINGVALUE", "SETMULTISTRINGVALUE" : Return {"hDefKey", "sSubKeyName", "sValueName", "sValue"}
+                Case "SETDWORDVALUE", "SETBINARYVALUE" : Return {"hDefKey", "sSubKeyName", "sValueName", "uValue"}
+            End Select
+            Return Nothing
+        End Function
+
         Friend Shared Function Invoke(ByVal target As ManagementObject, ByVal method As String, ByVal inParams As ManagementBaseObject, ByVal args As Object()) As ManagementBaseObject
             Dim out As New ManagementBaseObject()
             out("ReturnValue") = 0UI

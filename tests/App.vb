@@ -45,6 +45,19 @@ Friend Module App
         DomainTests.Browse("Workstations/Accounts/PC042")
     End Sub
 
+    ''' <summary>Scans PC042 while it reports another Windows version, such as 10.0.19045.</summary>
+    Public Sub ScanPC042As(ByVal version As String)
+        Ui.Reset()
+        Dim os = ManagePC.Stubs.StubData.Machine("PC042").Element("Win32_OperatingSystem")
+        Dim was = os.Attribute("Version").Value
+        os.SetAttributeValue("Version", version)
+        Try
+            ScanPC042()
+        Finally
+            os.SetAttributeValue("Version", was)
+        End Try
+    End Sub
+
     ''' <summary>Selects the item with the given text in a list, then clicks a menu item.</summary>
     Public Sub ClickOn(ByVal list As Func(Of ManagePC.NewMainForm, ListView), ByVal text As String, ByVal menu As Func(Of ManagePC.NewMainForm, ToolStripItem))
         Ui.Run(Sub()

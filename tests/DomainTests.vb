@@ -40,7 +40,13 @@ Public Class DomainTests
     Public Sub ClickingAComputerScansItWithItsUserDrivesPrintersGroupsAndPolicies()
         Ui.Reset()
         OpenMainForm(False)
-        Browse("Workstations/Accounts/PC042")
+        ' Where the decimal separator is a comma, the machine's dotted version is still read right.
+        Globalization.CultureInfo.DefaultThreadCurrentCulture = New Globalization.CultureInfo("fr-FR")
+        Try
+            Browse("Workstations/Accounts/PC042")
+        Finally
+            Globalization.CultureInfo.DefaultThreadCurrentCulture = Nothing
+        End Try
         Dim summary = Rows(Function(f) f.lv_Summary)
         Assert.Contains("Logged on User|CORP\jsmith (Locally)", summary)
         Assert.Contains("H|\\fileserver\home\jsmith", summary)
@@ -74,6 +80,24 @@ Public Class DomainTests
                End Sub)
         Assert.Contains("NOSUCHPC was not found in Active Directory", Ui.Messages)
         Assert.Empty(Rows(Function(f) f.lv_Summary))
+    End Sub
+
+    <Fact>
+    Public Sub AStartWithAnAddressThatDoesNotResolveShowsTheWindow()
+        Ui.Reset()
+        Try
+            Ui.Run(Sub()
+                       Form.Close()
+                       Application.RunLocal = False
+                       ManagePC.My.MyApplication.HostType = "IP"
+                       Form.ComputerBeingScanned = "127.0.0.9"
+                       Form.Show()
+                   End Sub)
+        Finally
+            ManagePC.My.MyApplication.HostType = String.Empty
+        End Try
+        Assert.Contains(Ui.Messages, Function(m) m.Contains("127.0.0.9"))
+        Assert.True(Ui.Run(Function() Form.Visible AndAlso Not Form.FormIsLoading))
     End Sub
 
     <Fact>

@@ -36,6 +36,8 @@ Public Class HistoryTests
     Public Sub FavouritesAreAddedListedScannedAndDeleted()
         ScanPC042()
         Ui.Run(Sub() Form.tabc_MainTabControl.SelectedTab = Form.tp_favourites)
+        ' The first favourite also makes the registry key that holds them.
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\\ManagePC\\Favourites", False)
         Ui.Run(Sub() Form.AddToFavouritesToolStripMenuItem1.PerformClick())
         Assert.Contains("PC042", Names(Function(f) f.lv_Favourites))
         OpenMainForm(False)

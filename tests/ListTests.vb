@@ -44,7 +44,8 @@ Public Class ListTests
 
     <Fact>
     Public Sub SoftwareListSkipsUpdatesAndUninstallsThroughATaskOrSilently()
-        ScanPC042()
+        ' On Windows 10 too, the 32-bit programs (Wow6432Node) are listed.
+        ScanPC042As("10.0.19045")
         Dim software = Names(Function(f) f.lv_Software)
         Assert.Contains("Adobe Reader XI (11.0.23)", software)
         Assert.DoesNotContain("Security Update for Windows (KB2533623)", software)
@@ -52,6 +53,10 @@ Public Class ListTests
         Dim task = MachineData("PC042").Elements("ScheduledTask").Single()
         Assert.Equal("ManagePC - Uninstall 7-Zip 19.00 (x64 edition)", task.Attribute("Name").Value)
         Assert.Equal("/x {23170F69-40C1-2702-1900-000001000000}", task.Element("ExecAction").Attribute("Arguments").Value)
+        ' A quoted uninstaller runs with its switches apart.
+        ClickOn(Function(f) f.lv_Software, "Legacy Timesheet Client", Function(f) f.Uninstall)
+        Dim action = MachineData("PC042").Elements("ScheduledTask").Single(Function(t) t.Attribute("Name").Value.EndsWith("Legacy Timesheet Client")).Element("ExecAction")
+        Assert.Equal({"C:\Program Files\Timesheet\unins000.exe", "/SILENT"}, {action.Attribute("Path").Value, action.Attribute("Arguments").Value})
         ClickOn(Function(f) f.lv_Software, "Notepad++ (64-bit x64)", Function(f) f.SilentUninstall)
         Assert.Contains(MachineData("PC042").Elements("Win32_Process"), Function(p) CStr(p.Attribute("CommandLine")) = """C:\Program Files\Notepad++\uninstall.exe"" /S")
         ClickOn(Function(f) f.lv_Software, "Intel(R) Graphics Media Accelerator Driver", Function(f) f.Uninstall)
@@ -72,7 +77,7 @@ Public Class ListTests
 
     <Fact>
     Public Sub DeletingStartupFolderEntriesRemovesTheirFilesFromTheShare()
-        ScanPC042()
+        ScanPC042As("10.0.19045")
         Ui.Answer(DialogResult.Yes, DialogResult.Yes)
         ClickOn(Function(f) f.lv_Startup, "OneNote 2010 Screen Clipper and Launcher", Function(f) f.DeleteToolStripMenuItem1)
         ClickOn(Function(f) f.lv_Startup, "Adobe Reader Speed Launch", Function(f) f.DeleteToolStripMenuItem1)

@@ -46,6 +46,8 @@ Public Class MenuTests
                                           o.txt_VNCPort.Text = "5901"
                                           o.txt_WMIQB.Text = Ui.Path("missing.exe")
                                           o.chk_CodecsScan.Checked = False
+                                          o.tb_WMI_Password.Text = "Wm1-Pa55"
+                                          o.tb_WMIPassConfirm.Text = "Wm1-Pa55"
                                           o.btn_OptionsOK.PerformClick()
                                       End Sub))
         Ui.Run(Sub() Form.OptionsToolStripMenuItem.PerformClick())
@@ -53,7 +55,12 @@ Public Class MenuTests
         Assert.False(Settings.ScanCodecs)
         ' As the next start reads them: what was saved, and the defaults that nothing changed.
         Dim saved As New ManagePC.My.MySettings()
-        Assert.Equal({"5901", "False", "True", "ManagePC.log", "127.0.0.1"}, {saved.VNCPort.ToString(), saved.ScanCodecs.ToString(), saved.AppConfigured.ToString(), saved.LogFileName, saved.WakeOnLanAddress})
+        Assert.Equal({"5901", "False", "True", "ManagePC.log", "127.0.0.1", "Wm1-Pa55"}, {saved.VNCPort.ToString(), saved.ScanCodecs.ToString(), saved.AppConfigured.ToString(), saved.LogFileName, saved.WakeOnLanAddress, saved.WMIPassword})
+        ' The password is not kept in plain text in the settings file.
+        Dim home = Environment.GetEnvironmentVariable("HOME")
+        Assert.DoesNotContain(IO.Directory.GetFiles(home, "*.config", IO.SearchOption.AllDirectories), Function(f) IO.File.ReadAllText(f).Contains("Wm1-Pa55"))
+        Assert.Contains(IO.Directory.GetFiles(home, "*.config", IO.SearchOption.AllDirectories), Function(f) IO.File.ReadAllText(f).Contains("<setting name=""WMIPassword"""))
+        Settings.WMIPassword = String.Empty
         Ui.Run(Sub() Form.tsmi_WQB.PerformClick())
         Assert.Contains(Ui.Messages, Function(m) m.StartsWith("Could not find WMI Query Builder at specified location"))
         Settings.WMIQBLoc = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(MenuTests).Assembly.Location), "..", "..", "..", "stubs", "programs", "WMI Query Builder.exe")
@@ -65,13 +72,22 @@ Public Class MenuTests
     <Fact>
     Public Sub ATabWhoseScanIsOffIsFilledWhenOpened()
         Settings.ScanCodecs = False
+        Settings.ScanGPOs = False
         Try
             OpenMainForm(True)
             Assert.Empty(Rows(Function(f) f.lv_Codecs))
             Ui.Run(Sub() ShowList(Form.lv_Codecs))
             Assert.Contains("msadp32.acm", Names(Function(f) f.lv_Codecs))
+            ' Opened again after the next scan, the tab is filled for that scan.
+            ScanPC042()
+            Ui.Run(Sub() ShowList(Form.lv_GPO))
+            Ui.Run(Sub() Form.TryMachineScan())
+            Assert.Empty(Rows(Function(f) f.lv_GPO))
+            Ui.Run(Sub() ShowList(Form.lv_GPO))
+            Assert.Contains("Default Domain Policy", Names(Function(f) f.lv_GPO))
         Finally
             Settings.ScanCodecs = True
+            Settings.ScanGPOs = True
         End Try
     End Sub
 
@@ -154,8 +170,12 @@ Public Class MenuTests
         OpenMainForm(True)
         Ui.Reset()
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(Ui.Run(Function() Form.CustomActionXMLFile).Replace("\", "/")))
+        Dim placeholderCanChange As Boolean = True
         Ui.Answer(New Action(Of Form)(Sub(f)
                                           Dim manage = CType(f, ManagePC.ManageCustomActions)
+                                          ' With no actions yet, only the placeholder row is listed, and it can't be changed.
+                                          manage.lv_CAItems.Items(0).Selected = True
+                                          placeholderCanChange = manage.btn_ChangeCA.Enabled
                                           manage.btn_NewAction.PerformClick()
                                           manage.btn_OK.PerformClick()
                                       End Sub),
@@ -174,6 +194,16 @@ Public Class MenuTests
                    customActions.DropDownItems.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Registry of this PC").PerformClick()
                End Sub)
         Assert.True(ToolTests.Recorded("regedit.exe /m"))
+        Assert.False(placeholderCanChange)
+        ' Deleting the only action and pressing OK leaves none.
+        Ui.Answer(New Action(Of Form)(Sub(f)
+                                          Dim manage = CType(f, ManagePC.ManageCustomActions)
+                                          manage.lv_CAItems.Items(0).Selected = True
+                                          manage.btn_DeleteCA.PerformClick()
+                                          manage.btn_OK.PerformClick()
+                                      End Sub), DialogResult.Yes)
+        Ui.Run(Sub() Form.ManageCustomActionsToolStripMenuItem.PerformClick())
+        Assert.Empty(Ui.Run(Function() Form.cms_Management.Items.OfType(Of ToolStripMenuItem)().Last(Function(i) i.Text = "Custom actions").DropDownItems.Cast(Of ToolStripItem)().ToList()))
     End Sub
 
 End Class

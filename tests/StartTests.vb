@@ -30,6 +30,16 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub ASwitchWithoutItsValueShowsTheSyntaxInsteadOfCrashing()
+        Using program = Start(Ui.Path("novalue"), "/name")
+            ' The syntax box waits for OK.
+            Dim ended = program.WaitForExit(10000)
+            If Not ended Then program.Kill()
+            Assert.False(ended)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ASilentScanSavesTheMachineAndEnds()
         Dim folder = Ui.Path("silent")
         Using program = Start(folder, "/name PC042 /silent")

@@ -122,8 +122,17 @@ Public Class ToolTests
                                           t.txt_TaskParameters.Text = "C: /U"
                                           t.chk_RunAsSystem.Checked = True
                                           t.btn_Daily.Checked = True
+                                          t.dtp_SchTaskStart.Value = New Date(2027, 1, 4, 9, 15, 0)
+                                          t.dtp_StartTime.Value = New Date(2027, 1, 4, 14, 30, 0)
+                                          t.chk_RunOnlyInternet.Checked = True
+                                          t.NumUD_MaxHours.Value = 2
+                                          t.NumUd_maxMinutes.Value = 30
                                           t.btn_CreateTask.PerformClick()
                                           output = t.lv_Output.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & i.SubItems(1).Text).ToList()
+                                          ' Task Scheduler refuses a task deleted when done that never ends.
+                                          t.txt_Description.Text = "Defrag once"
+                                          t.chk_deleteifnotscheduled.Checked = True
+                                          t.btn_CreateTask.PerformClick()
                                           t.Close()
                                       End Sub))
         Click(Function(f) f.btn_CreateScheduledTask)
@@ -131,7 +140,12 @@ Public Class ToolTests
         Assert.Contains("Command line: defrag.exe C: /U", output)
         Assert.Contains("Run As: SYSTEM", output)
         Assert.Contains(output, Function(o) o.StartsWith("Next Run Time: ") AndAlso CDate(o.Substring(15)) > Now)
-        Assert.Equal("DailyTrigger", MachineData("PC042").Elements("ScheduledTask").Single(Function(t) t.Attribute("Name").Value = "Nightly defrag").Elements().Last().Name.LocalName)
+        Dim task = MachineData("PC042").Elements("ScheduledTask").Single(Function(t) t.Attribute("Name").Value = "Nightly defrag")
+        Assert.Equal("DailyTrigger", task.Elements().Last().Name.LocalName)
+        Assert.Equal("2027-01-04T14:30:00", task.Element("DailyTrigger").Attribute("StartBoundary").Value)
+        Assert.Equal({"true", "PT2H30M"}, {task.Element("Settings").Attribute("RunOnlyIfNetworkAvailable").Value, task.Element("Settings").Attribute("ExecutionTimeLimit").Value})
+        Assert.Contains(Ui.Messages, Function(m) m.Contains("0x80041318"))
+        Assert.DoesNotContain(Ui.Messages, Function(m) m.StartsWith("Answering"))
     End Sub
 
     <Fact>

@@ -80,18 +80,19 @@ Namespace My
                     Case "/ip"
                         cmdLine = cmdLine Or CommandLine.IP
                         ptrArgs += 1
-                        cmdLineParam = CStr(_args.Item(ptrArgs))
+                        ' A switch with no value after it is an invalid command line.
+                        If ptrArgs < _args.Count Then cmdLineParam = CStr(_args.Item(ptrArgs)) Else cmdLine = cmdLine Or CommandLine.Invalid
                     Case "/name"
                         cmdLine = cmdLine Or CommandLine.Name
                         ptrArgs += 1
-                        cmdLineParam = CStr(_args.Item(ptrArgs))
+                        If ptrArgs < _args.Count Then cmdLineParam = CStr(_args.Item(ptrArgs)) Else cmdLine = cmdLine Or CommandLine.Invalid
                 End Select
 
                 ptrArgs += 1
 
             Next
 
-            If (cmdLine And CommandLine.None) <> 0 OrElse (cmdLine And CommandLine.Help) <> 0 OrElse (cmdLine And CommandLine.Invalid) <> 0 Then
+            If cmdLine = CommandLine.None OrElse (cmdLine And CommandLine.Help) <> 0 OrElse (cmdLine And CommandLine.Invalid) <> 0 Then
 
                 Try
                     My.Application.HideSplashScreen()

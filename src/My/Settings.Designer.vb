@@ -156,10 +156,10 @@ Namespace My
          Global.System.Configuration.DefaultSettingValueAttribute("")>  _
         Public Property ProxyPassword() As String
             Get
-                Return CType(Me("ProxyPassword"),String)
+                Return Unprotect(CType(Me("ProxyPassword"),String))
             End Get
             Set
-                Me("ProxyPassword") = value
+                Me("ProxyPassword") = Protect(value)
             End Set
         End Property
 
@@ -396,10 +396,10 @@ Namespace My
          Global.System.Configuration.DefaultSettingValueAttribute("")>  _
         Public Property WMIPassword() As String
             Get
-                Return CType(Me("WMIPassword"),String)
+                Return Unprotect(CType(Me("WMIPassword"),String))
             End Get
             Set
-                Me("WMIPassword") = value
+                Me("WMIPassword") = Protect(value)
             End Set
         End Property
 
