@@ -178,8 +178,9 @@ Friend NotInheritable Class SoftwareRoutines
             WriteLog("Uninstall with native uninstaller")
             ' A quoted program path is split from the switches after it; otherwise the whole
             ' string is the program path.
-            If FullUninstallString.StartsWith("""") AndAlso FullUninstallString.IndexOf(""""c, 1) > 0 Then
-                tDef.Actions.Add(New ExecAction(FullUninstallString.Substring(1, FullUninstallString.IndexOf(""""c, 1) - 1), FullUninstallString.Substring(FullUninstallString.IndexOf(""""c, 1) + 1).Trim, Nothing))
+            Dim pathEnd As Integer = FullUninstallString.IndexOf(""""c, 1)
+            If FullUninstallString.StartsWith("""") AndAlso pathEnd > 0 Then
+                tDef.Actions.Add(New ExecAction(FullUninstallString.Substring(1, pathEnd - 1), FullUninstallString.Substring(pathEnd + 1).Trim, Nothing))
             Else
                 tDef.Actions.Add(New ExecAction(FullUninstallString, Nothing, Nothing))
             End If

@@ -57,9 +57,9 @@ Public Class MenuTests
         Dim saved As New ManagePC.My.MySettings()
         Assert.Equal({"5901", "False", "True", "ManagePC.log", "127.0.0.1", "Wm1-Pa55"}, {saved.VNCPort.ToString(), saved.ScanCodecs.ToString(), saved.AppConfigured.ToString(), saved.LogFileName, saved.WakeOnLanAddress, saved.WMIPassword})
         ' The password is not kept in plain text in the settings file.
-        Dim home = Environment.GetEnvironmentVariable("HOME")
-        Assert.DoesNotContain(IO.Directory.GetFiles(home, "*.config", IO.SearchOption.AllDirectories), Function(f) IO.File.ReadAllText(f).Contains("Wm1-Pa55"))
-        Assert.Contains(IO.Directory.GetFiles(home, "*.config", IO.SearchOption.AllDirectories), Function(f) IO.File.ReadAllText(f).Contains("<setting name=""WMIPassword"""))
+        Dim configs = IO.Directory.GetFiles(Environment.GetEnvironmentVariable("HOME"), "*.config", IO.SearchOption.AllDirectories)
+        Assert.DoesNotContain(configs, Function(f) IO.File.ReadAllText(f).Contains("Wm1-Pa55"))
+        Assert.Contains(configs, Function(f) IO.File.ReadAllText(f).Contains("<setting name=""WMIPassword"""))
         Settings.WMIPassword = String.Empty
         Ui.Run(Sub() Form.tsmi_WQB.PerformClick())
         Assert.Contains(Ui.Messages, Function(m) m.StartsWith("Could not find WMI Query Builder at specified location"))
