@@ -7,6 +7,9 @@ Imports Microsoft.Win32.TaskScheduler
 Imports System.Windows.Forms
 Imports Microsoft.VisualBasic
 Imports System.ServiceProcess
+Imports System.ComponentModel
+Imports System.Runtime.Serialization.Formatters.Binary
+Imports Microsoft.Win32
 
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class NewMainForm
