@@ -14,7 +14,7 @@ Public NotInheritable Class ListViewHandler
 
         Dim llist_Summary() As String = {"Property", "Value"}
         Dim llist_Services() As String = {"Service Name", "Display Name", "State", "Start Mode", "Account", "File Name", "Description"}
-        Dim llist_Processess() As String = {"Process Name", "Process File Path", "Process ID", "Used Memory (KB)", "Used Swap (KB)"}
+        Dim llist_Processes() As String = {"Process Name", "Process File Path", "Process ID", "Used Memory (KB)", "Used Swap (KB)"}
         Dim llist_Updates() As String = {"Update Description", "Hotfix ID", "Install Date"}
         Dim llist_Env() As String = {"Variable Name", "Value", "UserName", "Scope"}
         Dim llist_Software() As String = {"Program Name", "Version", "Publisher", "Installation Path", "Uninstall String", "Quiet Uninstall String"}
@@ -27,7 +27,7 @@ Public NotInheritable Class ListViewHandler
 
         AddColumnHeaders(llist_Summary, NewMainForm.lv_Summary)
         AddColumnHeaders(llist_Services, NewMainForm.lv_Services)
-        AddColumnHeaders(llist_Processess, NewMainForm.lv_Processes)
+        AddColumnHeaders(llist_Processes, NewMainForm.lv_Processes)
         AddColumnHeaders(llist_Updates, NewMainForm.lv_Updates)
         AddColumnHeaders(llist_Env, NewMainForm.lv_Env)
         AddColumnHeaders(llist_Software, NewMainForm.lv_Software)
@@ -56,7 +56,7 @@ Public NotInheritable Class ListViewHandler
             ' Column indexes match the header arrays in AddListViewColumns. For processes, 2, 3
             ' and 4 are Process ID, Used Memory and Used Swap. For disks, 3 and 4 are Size and
             ' FreeSpace.
-            Select Case .Name.ToString.ToLower(CultureInfo.CurrentCulture)
+            Select Case .Name.ToLower(CultureInfo.CurrentCulture)
                 Case "lv_summary", "lv_services", "lv_env", "lv_usersgroups", "lv_startup"
                     .ListViewItemSorter = New ListViewItemComparer(col.Column, ListViewColumnDataType.String)
                 Case "lv_software"
@@ -365,7 +365,7 @@ Public NotInheritable Class ListViewHandler
 
             With dt.Columns
                 For Each col As ColumnHeader In lv.Columns
-                    .Add(col.Name.ToString)
+                    .Add(col.Name)
                 Next
                 .Add("icon")
             End With
@@ -382,7 +382,7 @@ Public NotInheritable Class ListViewHandler
 
                     ' Items added through the Integer-icon overloads use ImageIndex, so their
                     ' ImageKey, and the saved icon, is empty.
-                    .Item("icon") = item.ImageKey.ToString
+                    .Item("icon") = item.ImageKey
                 End With
                 dt.Rows.Add(dr)
             Next
@@ -415,7 +415,7 @@ Public NotInheritable Class ListViewHandler
                 ' Every item must belong to a group; the group header is what
                 ' ReloadUsersAndGroupsListviewFromXML uses to rebuild the groups.
                 .Item("group") = item.Group.Header
-                .Item("icon") = item.ImageKey.ToString
+                .Item("icon") = item.ImageKey
             End With
             dt.Rows.Add(dr)
         Next
@@ -431,7 +431,7 @@ Public NotInheritable Class ListViewHandler
 
         With dt.Columns
             For Each col As ColumnHeader In lv.Columns
-                .Add(col.Name.ToString)
+                .Add(col.Name)
             Next
             .Add("icon")
         End With
@@ -455,7 +455,7 @@ Public NotInheritable Class ListViewHandler
 
                 End Try
                 Try
-                    .Item(2) = item.ImageKey.ToString
+                    .Item(2) = item.ImageKey
                 Catch ex As Exception
 
                 End Try
@@ -494,7 +494,7 @@ Public NotInheritable Class ListViewHandler
                                 .UseItemStyleForSubItems = False
                                 .Tag = xmlfile.FullName
                                 .SubItems.Add(xmlfile.LastWriteTime.ToString)
-                                .SubItems.Add(xmlfile.FullName.ToString)
+                                .SubItems.Add(xmlfile.FullName)
                             End With
                             NewMainForm.lv_XML.Items.Add(lvi)
                         End If

@@ -53,7 +53,7 @@ Public Class ManageCustomActions
             ' position Load expects.
             With dtCustomActions.Columns
                 For Each col As ColumnHeader In lv_CAItems.Columns
-                    .Add(col.Name.ToString)
+                    .Add(col.Name)
                 Next
             End With
 

@@ -37,14 +37,12 @@ Public Class MappedDrivesAndLoggedOnUser
 
             ' Each subkey under the user's Network key is a drive letter. Registry subkey names
             ' are unique, so Add below cannot hit a duplicate key.
-            Dim I As String() = RR.EnumKeys(RegHive.HKEY_USERS, SubKeyPath)
+            Dim DriveLetters As String() = RR.EnumKeys(RegHive.HKEY_USERS, SubKeyPath)
 
-            If (I IsNot Nothing) AndAlso (I.Length <> 0) Then
-                Dim TempString As String
-                For Each DriveString As String In I
-                    TempString = DriveString
+            If (DriveLetters IsNot Nothing) AndAlso (DriveLetters.Length <> 0) Then
+                For Each DriveString As String In DriveLetters
                     DriveList = RR.GetValue(RegHive.HKEY_USERS, SubKeyPath & "\" & DriveString, "RemotePath").ToString
-                    DriveCollection.Add(TempString, DriveList)
+                    DriveCollection.Add(DriveString, DriveList)
                 Next
             End If
         Else
@@ -171,7 +169,6 @@ Public Class MappedDrivesAndLoggedOnUser
     Private Function GetUserSID(ByVal domain As String, ByVal user As String) As String
         Dim LDAPData As String() = {"name", "sAMAccountName", "distinguishedName"}
         Dim DomainToConnectTo As String = String.Empty
-        Dim vtSid As String
         Dim vSid As Byte() = Nothing
 
         ' If no list entry matches the upper-cased domain, the search runs with an empty
@@ -191,13 +188,12 @@ Public Class MappedDrivesAndLoggedOnUser
             ' Only an exact, case-insensitive account name match is used. The last match wins, and
             ' with no match vSid stays Nothing.
             If GetProperty(srchResult, "sAMAccountName").ToUpper(Globalization.CultureInfo.CurrentCulture) = user.ToUpper(Globalization.CultureInfo.CurrentCulture) Then
-                Using TemplateDE As New DirectoryServices.DirectoryEntry("LDAP://" & GetProperty(srchResult, "distinguishedName").ToString)
+                Using TemplateDE As New DirectoryServices.DirectoryEntry("LDAP://" & GetProperty(srchResult, "distinguishedName"))
                     vSid = CType(TemplateDE.Properties("objectSid").Value, [Byte]())
                 End Using
             End If
         Next
-        vtSid = NativeMethods.ConvertSid(vSid)
-        Return vtSid
+        Return NativeMethods.ConvertSid(vSid)
     End Function
 
 #Region "IDisposable Support"

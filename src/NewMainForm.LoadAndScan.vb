@@ -53,10 +53,10 @@ Partial Public Class NewMainForm
 
     Property RootLDAP() As DirectoryEntry
         Get
-            Return ldappath
+            Return rootDirectoryEntry
         End Get
         Set(ByVal value As DirectoryEntry)
-            ldappath = value
+            rootDirectoryEntry = value
         End Set
     End Property
 
@@ -197,8 +197,8 @@ Partial Public Class NewMainForm
 
             'Start with a new empty list
 
-            Dim pForestRootDisplayName As New ComboBoxItem("Select a domain", String.Empty)
-            cmb_Domainlist.Items.Add(pForestRootDisplayName)
+            Dim domainItem As New ComboBoxItem("Select a domain", String.Empty)
+            cmb_Domainlist.Items.Add(domainItem)
             IpTextBox1.Text = String.Empty
 
             ' crossRef objects live in the Partitions container under the configuration naming
@@ -214,9 +214,9 @@ Partial Public Class NewMainForm
                                         SearchScope.Subtree, "dnsroot", System.DirectoryServices.SortDirection.Ascending, ADpropstoload)
 
             For Each sresult As SearchResult In src
-                pForestRootDisplayName = New ComboBoxItem(GetProperty(sresult, "dnsRoot").ToUpper(System.Globalization.CultureInfo.CurrentCulture), GetProperty(sresult, "ncName"))
+                domainItem = New ComboBoxItem(GetProperty(sresult, "dnsRoot").ToUpper(System.Globalization.CultureInfo.CurrentCulture), GetProperty(sresult, "ncName"))
 
-                cmb_Domainlist.Items.Add(pForestRootDisplayName)
+                cmb_Domainlist.Items.Add(domainItem)
             Next
             cmb_Domainlist.SelectedIndex = 0
 
@@ -378,40 +378,40 @@ Partial Public Class NewMainForm
             WriteLog(e.Node.Text & " was selected.  Node Name=" & e.Node.Name & " Node Tag=" & e.Node.Tag.ToString)
         End Using
 
-        Dim this = e.Node
+        Dim clickedNode = e.Node
         ' Tag holds only "ou" or "computer", as set in BuildTreeView.
-        Select Case this.Tag.ToString
+        Select Case clickedNode.Tag.ToString
             Case "ou" 'This is an OU
 
                 If e.Button = MouseButtons.Right Then
-                    DirectCast(Me, NewMainForm).ADPanel_ContextMenuStrip.Show(tv_OUList, e.Location)
+                    ADPanel_ContextMenuStrip.Show(tv_OUList, e.Location)
                     Exit Sub
                 End If
 
                 'If there are no child nodes, then we need to populate them.
                 'This statement checks the number of child nodes.
-                Dim children As TreeNodeCollection = this.Nodes
+                Dim children As TreeNodeCollection = clickedNode.Nodes
 
                 'If the count of child nodes is 0 then Get the child nodes and add them
                 'to the tree view.
                 If children.Count = 0 Then
 
-                    WriteLog("Enumerating child objects for " & this.Text & "(" & this.Name & ", " & this.Tag.ToString & ")")
+                    WriteLog("Enumerating child objects for " & clickedNode.Text & "(" & clickedNode.Name & ", " & clickedNode.Tag.ToString & ")")
 
                     Using New CursorKeeper(Cursors.WaitCursor)
-                        BuildTreeView(this.Name, False)
-                        this.Expand()
+                        BuildTreeView(clickedNode.Name, False)
+                        clickedNode.Expand()
                     End Using
 
                 Else
-                    WriteLog(this.Name & " already has " & children.Count & " child nodes")
+                    WriteLog(clickedNode.Name & " already has " & children.Count & " child nodes")
                 End If
                 children = Nothing
 
             Case "computer"
 
                 ' ComputerBeingScanned upper-cases the node text it receives.
-                ComputerBeingScanned = this.Text         'Update the variable in this form, used throught the app
+                ComputerBeingScanned = clickedNode.Text         'Update the variable in this form, used throught the app
 
                 'Enable the Computer menu item and also Remote Access
                 If e.Button = MouseButtons.Right Then
@@ -486,17 +486,17 @@ Partial Public Class NewMainForm
             Next
             ' These loops cast every entry to ToolStripMenuItem, so these menus must hold no
             ' separators or other item types.
-            For Each item As System.Windows.Forms.ToolStripMenuItem In DirectCast(Me, NewMainForm).Services_ContextMenu.Items
+            For Each item As System.Windows.Forms.ToolStripMenuItem In Services_ContextMenu.Items
                 item.Enabled = False
             Next
-            For Each item As System.Windows.Forms.ToolStripMenuItem In DirectCast(Me, NewMainForm).Processes_ContextMenu.Items
+            For Each item As System.Windows.Forms.ToolStripMenuItem In Processes_ContextMenu.Items
                 item.Enabled = False
             Next
-            For Each item As System.Windows.Forms.ToolStripMenuItem In DirectCast(Me, NewMainForm).cms_Reporting.Items
+            For Each item As System.Windows.Forms.ToolStripMenuItem In cms_Reporting.Items
                 item.Enabled = False
             Next
 
-            With DirectCast(Me, NewMainForm)
+            With Me
                 .Software_ContextMenuStrip.Enabled = False
                 .ManagementToolStripMenuItem.Enabled = False
                 .ReportingToolStripMenuItem.Enabled = False
@@ -504,7 +504,7 @@ Partial Public Class NewMainForm
 
             'Next handle specific toolstrip items that can always be used even if the 
             'machine becomes unavailable
-            For Each item As ToolStripItem In DirectCast(Me, NewMainForm).tls_Main.Items
+            For Each item As ToolStripItem In tls_Main.Items
                 If item.Name Is "btn_Help" Then
                     item.Enabled = True
                 Else
@@ -515,7 +515,7 @@ Partial Public Class NewMainForm
         Else
             'Turn the items back on
 
-            For Each item As System.Windows.Forms.ToolStripMenuItem In DirectCast(Me, NewMainForm).Services_ContextMenu.Items
+            For Each item As System.Windows.Forms.ToolStripMenuItem In Services_ContextMenu.Items
                 item.Enabled = True
             Next
 
@@ -523,14 +523,14 @@ Partial Public Class NewMainForm
                 item.Enabled = True
             Next
 
-            For Each item As System.Windows.Forms.ToolStripMenuItem In DirectCast(Me, NewMainForm).Processes_ContextMenu.Items
+            For Each item As System.Windows.Forms.ToolStripMenuItem In Processes_ContextMenu.Items
                 item.Enabled = True
             Next
-            For Each item As System.Windows.Forms.ToolStripMenuItem In DirectCast(Me, NewMainForm).cms_Reporting.Items
+            For Each item As System.Windows.Forms.ToolStripMenuItem In cms_Reporting.Items
                 item.Enabled = True
             Next
 
-            With DirectCast(Me, NewMainForm)
+            With Me
                 .Software_ContextMenuStrip.Enabled = True
                 .ManagementToolStripMenuItem.Enabled = True
                 .ReportingToolStripMenuItem.Enabled = True
@@ -538,7 +538,7 @@ Partial Public Class NewMainForm
 
             ' Enabling turns on every toolbar item, whereas disabling keeps only the help button
             ' on.
-            For Each item As ToolStripItem In DirectCast(Me, NewMainForm).tls_Main.Items
+            For Each item As ToolStripItem In tls_Main.Items
                 item.Enabled = True
             Next
         End If

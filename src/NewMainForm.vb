@@ -183,7 +183,7 @@ Partial Public Class NewMainForm
    ''' Both names are String here, for the same reason as the line above.
    ''' </summary>
    Private Loggedonuserid, LoggedonuserDomain As String
-   Private ldappath As DirectoryEntry
+   Private rootDirectoryEntry As DirectoryEntry
    Private computerldappath As String
    Private src As DirectoryServices.SearchResultCollection
    Private ADpropstoload() As String

@@ -64,7 +64,7 @@ Public Class New_Custom_Action
         Using openFD As New OpenFileDialog()
             openFD.Title = "Select program"
             If openFD.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Me.txt_CACommandLine.Text = openFD.FileName.ToString
+                Me.txt_CACommandLine.Text = openFD.FileName
             End If
         End Using
     End Sub

@@ -32,7 +32,7 @@ Partial Public NotInheritable Class Non_Form_Routines
 
     Public Shared Sub MachineControl(ByVal command As String)
         ' Valid values for command are reboot, shutdown, logoff
-        Dim WMIaction As String = String.Empty
+        Dim confirmMessage As String = String.Empty
         ' This local class is used only to obtain the Win32Shutdown parameter shape. The method is
         ' invoked on the remote OS objects returned by WW.OSInfo.
         Dim objectClass As New ManagementClass("Win32_OperatingSystem")
@@ -45,16 +45,16 @@ Partial Public NotInheritable Class Non_Form_Routines
                 RebootMachine(True)
                 Exit Sub
             Case "shutdown"
-                WMIaction = "Are you sure you wish to shutdown " & NewMainForm.ComputerBeingScanned & "?"
+                confirmMessage = "Are you sure you wish to shutdown " & NewMainForm.ComputerBeingScanned & "?"
                 ' In Win32Shutdown, flag 1 requests a shutdown and flag 4 requests a forced
                 ' logoff. Reboot never reaches here because it is handled by shutdown.exe instead.
                 inParams("Flags") = "1"
             Case "logoff"
-                WMIaction = "Are you sure you wish to logoff the remote user?"
+                confirmMessage = "Are you sure you wish to logoff the remote user?"
                 inParams("Flags") = "4"
         End Select
 
-        If ConfirmAction(WMIaction) = DialogResult.Yes Then
+        If ConfirmAction(confirmMessage) = DialogResult.Yes Then
             WriteLog("Performing remote " & command)
             ' Win32Shutdown is invoked on every OS instance that WW.OSInfo returns.
             For Each objectInstance In NewMainForm.WW.OSInfo
@@ -92,8 +92,7 @@ Partial Public NotInheritable Class Non_Form_Routines
     End Sub
 
     Public Shared Function ConfirmAction(ByVal msg As String) As DialogResult
-        Dim result = MessageBox.Show(msg, "Confirm action", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        Return result
+        Return MessageBox.Show(msg, "Confirm action", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
     End Function
 
@@ -501,8 +500,8 @@ Partial Public NotInheritable Class Non_Form_Routines
 
         ' Bit 2 of userAccountControl marks a disabled account. For example, 514 (512 + 2) gives 2
         ' and returns False, while 512 gives 0 and returns True. All other bits are ignored.
-        Dim isActive As Integer = (userAccountControl And ADS_UF_ACCOUNTDISABLE)
-        If isActive > 0 Then
+        Dim disabledBit As Integer = (userAccountControl And ADS_UF_ACCOUNTDISABLE)
+        If disabledBit > 0 Then
             Return False
         Else
             Return True
@@ -577,7 +576,7 @@ Partial Public NotInheritable Class Non_Form_Routines
         Dim sExcelColumn As String
         Dim i As Integer
         Dim lvsi As ListViewItem
-        Dim LV1, LV2, lvRow As Integer
+        Dim letterOffset, prefixLetter, lvRow As Integer
         With wb
 
             ' Worksheets.Add inserts the new sheet before the active one, so the sheets end up in
@@ -598,22 +597,23 @@ Partial Public NotInheritable Class Non_Form_Routines
                     Exit For
                 End If
 
-                LV1 = CShort(i)
+                letterOffset = i
 
-                LV2 = 0
+                prefixLetter = 0
                 ' Splits the zero-based column index into a letter offset and a prefix count. For
-                ' example, i = 27 gives LV1 = 1 and LV2 = 1, so the column is "ab". With i capped
-                ' at 254, LV2 is at most 9, so the prefix never goes past "i".
-                Do Until LV1 < 26
-                    LV1 = CShort(LV1 - 26)
-                    LV2 = CShort(LV2 + 1)
+                ' example, i = 27 gives letterOffset = 1 and prefixLetter = 1, so the column is
+                ' "ab". With i capped at 254, prefixLetter is at most 9, so the prefix never goes
+                ' past "i".
+                Do Until letterOffset < 26
+                    letterOffset = letterOffset - 26
+                    prefixLetter = prefixLetter + 1
 
                 Loop
                 ' Converts the column number to the corresponding lowercase letter (97 is the ASCII code for a)
-                sExcelColumn = Microsoft.VisualBasic.ChrW(97 + LV1)
-                If LV2 > 0 Then
+                sExcelColumn = Microsoft.VisualBasic.ChrW(97 + letterOffset)
+                If prefixLetter > 0 Then
                     ' convert number to numeric character.  See above.
-                    sExcelColumn = Microsoft.VisualBasic.ChrW(96 + LV2) & sExcelColumn
+                    sExcelColumn = Microsoft.VisualBasic.ChrW(96 + prefixLetter) & sExcelColumn
                 End If
                 ' Now have the actual column
 
@@ -644,24 +644,24 @@ Partial Public NotInheritable Class Non_Form_Routines
                         Exit For
                     End If
 
-                    LV1 = CShort(i) ' truncates, warning
-                    LV2 = 0
-                    Do Until LV1 < 26
-                        LV1 = CShort(LV1 - 26)
-                        LV2 = CShort(LV2 + 1)
+                    letterOffset = i
+                    prefixLetter = 0
+                    Do Until letterOffset < 26
+                        letterOffset = letterOffset - 26
+                        prefixLetter = prefixLetter + 1
                     Loop
-                    sExcelColumn = Microsoft.VisualBasic.ChrW(97 + LV1)
-                    If LV2 > 0 Then
-                        sExcelColumn = Microsoft.VisualBasic.ChrW(96 + LV2) & sExcelColumn
+                    sExcelColumn = Microsoft.VisualBasic.ChrW(97 + letterOffset)
+                    If prefixLetter > 0 Then
+                        sExcelColumn = Microsoft.VisualBasic.ChrW(96 + prefixLetter) & sExcelColumn
                     End If
                     ' Now have the actual column
 
 
                     With XL.Range(sExcelColumn & CStr(lvRow)) 'Excel is 1 based
-                        .Value = lvsi.SubItems(CInt(i)).Text
+                        .Value = lvsi.SubItems(i).Text
                     End With
                 Next
-                lvRow = CShort(lvRow + 1)
+                lvRow = lvRow + 1
             Next
         End With
         ' AutoFit applies to the active sheet, which is the one added last.

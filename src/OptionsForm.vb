@@ -3,7 +3,7 @@
 ''' writes the values back, creates the XML folder, logs the settings and saves.
 ''' </summary>
 Public Class OptionsForm
-    Private Sub frmOptions_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub OptionsForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Icon = My.Resources.ManagePC
 
@@ -222,7 +222,7 @@ Public Class OptionsForm
 
             If OpenFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-                txt_VncViewerLoc.Text = OpenFileDialog.FileName.ToString
+                txt_VncViewerLoc.Text = OpenFileDialog.FileName
 
             End If
         End Using 'OpenFileDialog
@@ -297,7 +297,7 @@ Public Class OptionsForm
 
             If OpenFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-                txt_WMIQB.Text = OpenFileDialog.FileName.ToString
+                txt_WMIQB.Text = OpenFileDialog.FileName
 
             End If
         End Using 'OpenFileDialog
@@ -315,7 +315,7 @@ Public Class OptionsForm
 
             If OpenFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-                txt_RemoteExecLoc.Text = OpenFileDialog.FileName.ToString
+                txt_RemoteExecLoc.Text = OpenFileDialog.FileName
 
             End If
         End Using 'OpenFileDialog

@@ -113,7 +113,6 @@ Public Class RemoteRegistry
         mparams("sSubKeyName") = sSubKeyName
         mparams("sValueName") = sValueName
         Dim mout As Management.ManagementBaseObject
-        Dim realVal As Object = Nothing
         Select Case regValueType
             Case RegType.REG_SZ
                 mparams("sValue") = value
@@ -195,8 +194,7 @@ Public Class RemoteRegistry
 
     Public Sub DeleteValue(ByVal hDefKey As RegHive, ByVal sSubKeyName As String, ByVal sValueName As String)
         Dim moutDelete As System.Management.ManagementBaseObject
-        Dim mparamsDelete As System.Management.ManagementBaseObject = mc.GetMethodParameters("DEleteValue")
-        mparamsDelete = mc.GetMethodParameters("DeleteValue")
+        Dim mparamsDelete As System.Management.ManagementBaseObject = mc.GetMethodParameters("DeleteValue")
         mparamsDelete("hDefKey") = hDefKey
         mparamsDelete("sSubKeyName") = sSubKeyName
         mparamsDelete("sValueName") = sValueName

@@ -26,7 +26,7 @@ Public Class ScheduledTasksForm
 
 
 
-    Private Sub Frm_SchTask_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ScheduledTasksForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         With Me
 
@@ -62,7 +62,6 @@ Public Class ScheduledTasksForm
         'If alternate credentials are set in MySettings, impersonate that account
         If My.Settings.WMIUserID <> String.Empty Then
             WriteLog("Using Impersonation for " & My.Settings.WMIUserID)
-            Dim bln_Impersonation As Boolean = True
             Try
                 ' If impersonation fails, the error is shown and the task is created under the
                 ' current account.
@@ -345,7 +344,7 @@ Public Class ScheduledTasksForm
     Private Sub CreateMonthlyTask(ByVal t As TaskDefinition)
         WriteLog("Creating Monthly task " & t.RegistrationInfo.Description)
         ' Left at 0 if the week text matches no Case.
-        Dim WOM As WhichWeek
+        Dim weekOfMonth As WhichWeek
         If rb_WhichWeek.Checked Then
             ' The day name is compared case-sensitively. The week name below is lowercased first.
             Dim whichDay As String = cmb_WhichDay.Text
@@ -366,18 +365,17 @@ Public Class ScheduledTasksForm
                     DOW = DaysOfTheWeek.Sunday
             End Select
 
-            Dim Which As String = cmb_WhichWeek.Text.ToLower
-            Select Case Which
+            Select Case cmb_WhichWeek.Text.ToLower
                 Case "first"
-                    WOM = WhichWeek.FirstWeek
+                    weekOfMonth = WhichWeek.FirstWeek
                 Case "second"
-                    WOM = WhichWeek.SecondWeek
+                    weekOfMonth = WhichWeek.SecondWeek
                 Case "third"
-                    WOM = WhichWeek.ThirdWeek
+                    weekOfMonth = WhichWeek.ThirdWeek
                 Case "fourth"
-                    WOM = WhichWeek.FourthWeek
+                    weekOfMonth = WhichWeek.FourthWeek
                 Case "last"
-                    WOM = WhichWeek.LastWeek
+                    weekOfMonth = WhichWeek.LastWeek
             End Select
 
             ' The With block below replaces all three constructor values.
@@ -387,7 +385,7 @@ Public Class ScheduledTasksForm
                 ' For example, 06:45 gives 06:45:00 on the chosen day.
                 .StartBoundary = dtp_SchTaskStart.Value.Date + TimeSpan.FromHours(dtp_StartTime.Value.Hour) + TimeSpan.FromMinutes((dtp_StartTime.Value.Minute))
                 .DaysOfWeek = DOW
-                .WeeksOfMonth = WOM
+                .WeeksOfMonth = weekOfMonth
                 .MonthsOfYear = GetMonths()
                 If dtp_SchTaskEnd.Enabled = True Then
                     ' Ends at midnight at the start of the chosen end day.
@@ -445,11 +443,8 @@ Public Class ScheduledTasksForm
 
     Private Function GetMonths() As MonthsOfTheYear
 
-        Dim Selected, Months As MonthsOfTheYear
         ' Starts with no months, so unchecking all twelve returns 0.
-        Months = 0
-
-        Selected = Months
+        Dim Selected As MonthsOfTheYear = 0
 
         With Me
             ' chk_AllMonths is not read here; its handler sets the twelve boxes instead.
@@ -479,8 +474,7 @@ Public Class ScheduledTasksForm
         lv_Output.Items.Clear()
         ' A connection of its own reads the registered task back.
         Dim Schsvc As New TaskService(NewMainForm.ComputerBeingScanned)
-        Dim tf2 As TaskFolder = Schsvc.RootFolder
-        Dim t As Task = tf2.Tasks(SchTask.RegistrationInfo.Description)
+        Dim t As Task = Schsvc.RootFolder.Tasks(SchTask.RegistrationInfo.Description)
 
         ListViewHandler.AddListViewItem(lv_Output, "Name: ", t.Name)
         ' The create routine adds exactly one action, so index 0 is the command.

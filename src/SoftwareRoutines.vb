@@ -115,7 +115,7 @@ Friend NotInheritable Class SoftwareRoutines
     Public Shared Sub Uninstall_Software(ByVal softname As String)
 
         Dim FullUninstallString As String
-        FullUninstallString = NewMainForm.lv_Software.SelectedItems.Item(0).SubItems(4).Text.ToString
+        FullUninstallString = NewMainForm.lv_Software.SelectedItems.Item(0).SubItems(4).Text
 
         If FullUninstallString = "N/A" Then
             MessageBox.Show("This software cannot be uninstalled remotely", "Cannot uninstall", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -222,8 +222,8 @@ Friend NotInheritable Class SoftwareRoutines
         Dim FullUninstallString As String
         Dim QuietUninstallString As String
 
-        FullUninstallString = NewMainForm.lv_Software.SelectedItems.Item(0).SubItems(4).Text.ToString
-        QuietUninstallString = NewMainForm.lv_Software.SelectedItems.Item(0).SubItems(5).Text.ToString
+        FullUninstallString = NewMainForm.lv_Software.SelectedItems.Item(0).SubItems(4).Text
+        QuietUninstallString = NewMainForm.lv_Software.SelectedItems.Item(0).SubItems(5).Text
 
         If FullUninstallString.ToLower(CultureInfo.CurrentCulture).StartsWith("msiexec") Then
             ' For example, "MsiExec.exe /I{id}" becomes "msiexec /x {id} /qn".

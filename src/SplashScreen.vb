@@ -10,7 +10,7 @@ Public NotInheritable Class SplashScreen
             .Icon = My.Resources.ManagePC
             .lbl_AppTitle.Text = Application.ProductName
             .lbl_Version.Text = "Version " & Application.ProductVersion
-            .lbl_Copyright.Text = My.Application.Info.Copyright.ToString
+            .lbl_Copyright.Text = My.Application.Info.Copyright
             .lbl_Pleasewait.Text = "Please wait whilst the application loads."
         End With
     End Sub

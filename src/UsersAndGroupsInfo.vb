@@ -47,7 +47,7 @@ Public NotInheritable Class UsersAndGroupsInfo
     ''' <remarks></remarks>
     Private Shared Sub GetUsersFromGroup(ByVal group As String, ByVal lvg As ListViewGroup)
 
-        Dim tmiImageName As String = String.Empty
+        Dim imageKey As String = String.Empty
         Dim Name As String
 
         Using grp As New DirectoryEntry("WinNT://" & NewMainForm.ComputerBeingScanned & "/" & group & ",group")
@@ -70,17 +70,17 @@ Public NotInheritable Class UsersAndGroupsInfo
                     ' Anything other than a group is shown with the user icon.
                     Select Case user.SchemaClassName.ToUpper(CultureInfo.CurrentCulture)
                         Case "USER"
-                            tmiImageName = "ico_user"
+                            imageKey = "ico_user"
 
                         Case "GROUP"
-                            tmiImageName = "ico_group"
+                            imageKey = "ico_group"
 
                         Case Else
-                            tmiImageName = "ico_user"
+                            imageKey = "ico_user"
 
                     End Select
 
-                    AddListViewItem(NewMainForm.lv_UsersGroups, tmiImageName, lvg, Name)
+                    AddListViewItem(NewMainForm.lv_UsersGroups, imageKey, lvg, Name)
 
                 End Using
 

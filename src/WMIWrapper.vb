@@ -235,8 +235,8 @@ Public NotInheritable Class WMIWrapper
             MessageBox.Show(user_name & " has insufficient rights on " & computername, "Access Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Non_Form_Routines.WriteLog("WMI error: Access denied")
         Catch ex As Exception
-            Non_Form_Routines.WriteLog("WMI Connection Problem: " & ex.Message.ToString)
-            MessageBox.Show("WMI Connection Problem: " & ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Non_Form_Routines.WriteLog("WMI Connection Problem: " & ex.Message)
+            MessageBox.Show("WMI Connection Problem: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             NewMainForm.UpdateStatusStripLabel("WMI Connection Error!")
             NewMainForm.Cursor = Cursors.Default
         End Try
@@ -291,7 +291,6 @@ Public NotInheritable Class WMIWrapper
     End Function
 
     Public Function GetStartupItems() As ManagementObjectCollection
-        Dim logged_user As String = NewMainForm.LoggedUserDomain & "\\" & NewMainForm.LoggedUserID
         ' The query is unfiltered, so startup entries for all users are returned.
         Return RunQuery("Select * from Win32_StartupCommand")
         'Caption

@@ -81,11 +81,11 @@ Namespace My
                         cmdLine = cmdLine Or CommandLine.IP
                         ptrArgs += 1
                         ' A switch with no value after it is an invalid command line.
-                        If ptrArgs < _args.Count Then cmdLineParam = CStr(_args.Item(ptrArgs)) Else cmdLine = cmdLine Or CommandLine.Invalid
+                        If ptrArgs < _args.Count Then cmdLineParam = _args.Item(ptrArgs) Else cmdLine = cmdLine Or CommandLine.Invalid
                     Case "/name"
                         cmdLine = cmdLine Or CommandLine.Name
                         ptrArgs += 1
-                        If ptrArgs < _args.Count Then cmdLineParam = CStr(_args.Item(ptrArgs)) Else cmdLine = cmdLine Or CommandLine.Invalid
+                        If ptrArgs < _args.Count Then cmdLineParam = _args.Item(ptrArgs) Else cmdLine = cmdLine Or CommandLine.Invalid
                 End Select
 
                 ptrArgs += 1
@@ -143,10 +143,8 @@ Namespace My
 
         Private Sub MyApplication_StartupNextInstance(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.StartupNextInstanceEventArgs) Handles Me.StartupNextInstance
 
-            MainForm = MainForm
-
             Try
-                My.Forms.NewMainForm.ComputerBeingScanned = e.CommandLine.Item(1).ToString
+                My.Forms.NewMainForm.ComputerBeingScanned = e.CommandLine.Item(1)
                 My.Forms.NewMainForm.TryMachineScan()
             Catch ex As Exception
                 ' Do Nothing
