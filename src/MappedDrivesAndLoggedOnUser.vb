@@ -12,9 +12,9 @@ Public Class MappedDrivesAndLoggedOnUser
 #Region "Declarations"
     Private ReadOnly wrapper As WMIWrapper
     ''' <summary>
-    ''' Every row this class adds goes into the first group of the summary list.
+    ''' Every row this class adds goes into the Computer group of the summary list.
     ''' </summary>
-    Private ReadOnly lvg As ListViewGroup = NewMainForm.lv_Summary.Groups(0)
+    Private ReadOnly lvg As ListViewGroup = NewMainForm.lv_Summary.Groups("lvg_Computer")
     Private SessionName As String = String.Empty
 #End Region
 
@@ -58,7 +58,7 @@ Public Class MappedDrivesAndLoggedOnUser
             ListViewHandler.AddListViewItem(NewMainForm.lv_Summary, "ico_user", lvg, "Logged on User", New String() {My.User.Name.ToUpper(Globalization.CultureInfo.CurrentCulture)})
             User = String.Empty
         Else
-            Dim OSBeingScanned As String = NewMainForm.lv_Summary.Groups(3).Items(1).SubItems(1).Text
+            Dim OSBeingScanned As String = NewMainForm.lv_Summary.Groups("lvg_OS").Items(1).SubItems(1).Text
             ' Reads the first three characters of the version text as a number. For example,
             ' "6.1.7601" gives 6.1 and takes the XP path.
             Dim OSVersion As Double = Convert.ToDouble(OSBeingScanned.Substring(0, 3), Globalization.CultureInfo.InvariantCulture)

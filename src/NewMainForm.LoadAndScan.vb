@@ -176,9 +176,7 @@ Partial Public Class NewMainForm
             With Me
                 .Panel3.Dock = DockStyle.Fill
                 .grpb_ScanSingleMachine.Hide()
-                ' The tab is removed by position, so reordering the tabs changes which page
-                ' disappears in local mode.
-                .tabc_MachineInfo.Controls.Remove(.tabc_MachineInfo.TabPages(10))
+                .tabc_MachineInfo.Controls.Remove(.tp_GPO)
                 ' Connection options are set before GetSummaryInfo runs, the same order
                 ' TryMachineScan uses.
                 .WW.SetupWMIConnectionOptions()
@@ -417,7 +415,7 @@ Partial Public Class NewMainForm
                 If e.Button = MouseButtons.Right Then
                     ' Right-click re-enables this one item even after MenuItemControl("disable")
                     ' turned off all of cms_Management.
-                    cms_Management.Items(8).Enabled = True
+                    AdminTasksToolStripMenuItem.Enabled = True
                     cms_Management.Show(tv_OUList, e.Location)
                     Exit Sub
                 End If

@@ -41,7 +41,7 @@ Partial Public Class NewMainForm
 
     ''' <summary>
     ''' Fills the summary list of the machine being scanned, one group a part of the machine. The
-    ''' group order is fixed: the logged-on user goes into group 0 and group 3 holds the OS version.
+    ''' logged-on user goes into the Computer group, and the OS group holds the OS version.
     ''' </summary>
     Public Sub GetSummaryInfo()
         UpdateStatusStripLabel("Getting summary information for " & ComputerBeingScanned & ". Please wait...")
