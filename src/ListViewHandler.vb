@@ -57,15 +57,8 @@ Public NotInheritable Class ListViewHandler
             ' and 4 are Process ID, Used Memory and Used Swap. For disks, 3 and 4 are Size and
             ' FreeSpace.
             Select Case .Name.ToLower(CultureInfo.CurrentCulture)
-                Case "lv_summary", "lv_services", "lv_env", "lv_usersgroups", "lv_startup"
+                Case "lv_summary", "lv_services", "lv_env", "lv_usersgroups", "lv_startup", "lv_software"
                     .ListViewItemSorter = New ListViewItemComparer(col.Column, ListViewColumnDataType.String)
-                Case "lv_software"
-                    Select Case col.Column
-                        Case 3
-                            .ListViewItemSorter = New ListViewItemComparer(col.Column, ListViewColumnDataType.String)
-                        Case Else
-                            .ListViewItemSorter = New ListViewItemComparer(col.Column, ListViewColumnDataType.String)
-                    End Select
                 Case "lv_processes"
                     Select Case col.Column
                         Case 2, 3, 4
