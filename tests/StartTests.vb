@@ -6,7 +6,7 @@ Public Class StartTests
     Private Shared Function Start(ByVal folder As String, ByVal arguments As String) As Process
         IO.Directory.CreateDirectory(folder)
         Dim exe = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(StartTests).Assembly.Location), "ManagePC.exe")
-        Dim info As New ProcessStartInfo("mono", """" & exe & """ " & arguments) With {.WorkingDirectory = folder, .UseShellExecute = False}
+        Dim info As New ProcessStartInfo("mono", """" & exe & """ " & arguments) With {.WorkingDirectory = folder, .UseShellExecute = False, .RedirectStandardOutput = True}
         info.EnvironmentVariables("HOME") = folder
         Return Process.Start(info)
     End Function
@@ -15,7 +15,7 @@ Public Class StartTests
     Public Sub RunLocalStartsWithTheSplashAndTheSummaryOfThisMachine()
         Dim folder = Ui.Path("start")
         Dim saved = IO.Path.Combine(folder, "XML", "comp_" & Environment.MachineName.ToUpper & ".xml")
-        Dim scan As String = String.Empty
+        Dim scan As String = String.Empty, dump As String = String.Empty
         Using program = Start(folder, "/runlocal")
             ' Not yet configured, the program then waits on its first-run question; the scan is saved before it.
             For i = 1 To 600
@@ -23,8 +23,15 @@ Public Class StartTests
                 If IO.File.Exists(saved) Then scan = IO.File.ReadAllText(saved)
                 If scan.Contains("<Startup>") OrElse program.HasExited Then Exit For
             Next
+            ' By then the splash is gone: Mono dumps every thread's stack to the output on SIGQUIT.
+            Threading.Thread.Sleep(2000)
+            Process.Start("kill", "-QUIT " & program.Id).WaitForExit()
+            Threading.Thread.Sleep(2000)
             If Not program.HasExited Then program.Kill()
+            dump = program.StandardOutput.ReadToEnd()
         End Using
+        ' Only the main window's message loop is left; the splash's would take its X events and hang it.
+        Assert.Equal(1, Text.RegularExpressions.Regex.Matches(dump, "Application\.Run \(System\.Windows\.Forms\.ApplicationContext\)").Count)
         Assert.Contains("<Column1>Name</Column1>" & vbLf & "    <Column2>LOCALHOST</Column2>", scan.Replace(vbCrLf, vbLf))
         Assert.Contains("<Column2>Microsoft Windows 7 Professional</Column2>", scan)
     End Sub

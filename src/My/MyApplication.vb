@@ -10,6 +10,9 @@ Namespace My
         ''' main form's Load and read that form's FormIsLoading instead of its own thread's.
         ''' Forms are kept per thread, so the splash's first tick builds a NewMainForm of its own; the
         ''' main thread waits for that tick, as text drawn on two threads at once crashes libgdiplus.
+        ''' Mono hides the splash by disposing it from the main thread, which does not end its loop;
+        ''' left running, that loop takes X events that the main window waits for and hangs it. So the
+        ''' loop ends itself, on its own thread, when it is idle and the splash is gone.
         ''' </summary>
         Protected Overrides Function OnInitialize(ByVal commandLineArgs As ReadOnlyCollection(Of String)) As Boolean
             If Me.EnableVisualStyles Then Global.System.Windows.Forms.Application.EnableVisualStyles()
@@ -17,8 +20,14 @@ Namespace My
             Dim ticked As New Threading.ManualResetEvent(False)
             Dim splashThread As New Threading.Thread(Sub()
                                                          OnCreateSplashScreen()
-                                                         AddHandler CType(Me.SplashScreen, SplashScreen).Timer1.Tick, Sub() ticked.Set()
-                                                         Global.System.Windows.Forms.Application.Run(Me.SplashScreen)
+                                                         Dim splash = Me.SplashScreen, loopThread = Threading.Thread.CurrentThread
+                                                         AddHandler CType(splash, SplashScreen).Timer1.Tick, Sub() ticked.Set()
+                                                         Dim endWhenHidden As EventHandler = Sub()
+                                                                                                 If splash.IsDisposed AndAlso Threading.Thread.CurrentThread Is loopThread Then Global.System.Windows.Forms.Application.ExitThread()
+                                                                                             End Sub
+                                                         AddHandler Global.System.Windows.Forms.Application.Idle, endWhenHidden
+                                                         Global.System.Windows.Forms.Application.Run(splash)
+                                                         RemoveHandler Global.System.Windows.Forms.Application.Idle, endWhenHidden
                                                          ticked.Set()
                                                      End Sub)
             splashThread.SetApartmentState(Threading.ApartmentState.STA)
