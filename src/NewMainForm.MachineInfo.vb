@@ -6,7 +6,7 @@ Partial Public Class NewMainForm
     ''' <summary>The names under which each list is saved in comp_NAME.xml, and reloaded from it.</summary>
     Private ReadOnly ListTables As New Dictionary(Of String, String) From {
         {"lv_Services", "Services"}, {"lv_Processes", "Processes"}, {"lv_Updates", "Updates"}, {"lv_Env", "Environment"},
-        {"lv_Codecs", "Codecs"}, {"lv_Software", "Software"}, {"lv_Disks", "Disks"}, {"lv_Startup", "Startup"}, {"lv_GPO", "GPO"}}
+        {"lv_Codecs", "Codecs"}, {"lv_Software", "Software"}, {"lv_Disks", "DiskDetails"}, {"lv_Startup", "Startup"}, {"lv_GPO", "GPO"}}
 
     Public Sub UpdateStatusStripLabel(ByVal text As String)
         lbl_Status.Text = text
@@ -200,7 +200,7 @@ Partial Public Class NewMainForm
                             CStr(mo("Status")), CStr(mo("VolumeSerialNumber")))
         Next
         AutoSizeColumns(lv_Disks)
-        ExportLV2XML(lv_Disks, False, "Disks")
+        ExportLV2XML(lv_Disks, False, "DiskDetails")
         DisksInfoRetrieved = True
     End Sub
 

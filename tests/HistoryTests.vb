@@ -30,6 +30,9 @@ Public Class HistoryTests
                End Sub)
         Assert.StartsWith("Showing data saved for PC042", Ui.Run(Function() Form.lbl_PreviousDataFound.Text))
         Assert.Contains("Operating System|Microsoft Windows 7 Professional|ico_OS", Rows(Function(f) f.lv_Summary))
+        ' The summary's Disks group and the Disks list are saved apart and both come back.
+        Assert.Contains("C:|91.98 GB free of 238.37 GB|ico_HDD", Rows(Function(f) f.lv_Summary))
+        Assert.Equal({"C:", "D:", "Z:"}, Names(Function(f) f.lv_Disks).OrderBy(Function(n) n))
     End Sub
 
     <Fact>
