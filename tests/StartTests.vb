@@ -25,7 +25,7 @@ Public Class StartTests
             Next
             ' By then the splash is gone: Mono dumps every thread's stack to the output on SIGQUIT.
             Threading.Thread.Sleep(2000)
-            Process.Start("kill", "-QUIT " & program.Id).WaitForExit()
+            Process.Start("sh", "-c ""kill -QUIT " & program.Id & """").WaitForExit()
             Threading.Thread.Sleep(2000)
             If Not program.HasExited Then program.Kill()
             dump = program.StandardOutput.ReadToEnd()
