@@ -11,11 +11,23 @@ Public Class StartTests
         Return Process.Start(info)
     End Function
 
+    ''' <summary>
+    ''' Counts the message loops of a running program, from the stacks that Mono writes to its output on
+    ''' SIGQUIT, and ends it. Only the main window's loop should be left; the splash's would read its X events.
+    ''' </summary>
+    Private Shared Function MessageLoops(ByVal program As Process) As Integer
+        Threading.Thread.Sleep(2000)
+        Process.Start("sh", "-c ""kill -QUIT " & program.Id & """").WaitForExit()
+        Threading.Thread.Sleep(2000)
+        If Not program.HasExited Then program.Kill()
+        Return Text.RegularExpressions.Regex.Matches(program.StandardOutput.ReadToEnd(), "Application\.Run \(System\.Windows\.Forms\.ApplicationContext\)").Count
+    End Function
+
     <Fact>
     Public Sub RunLocalStartsWithTheSplashAndTheSummaryOfThisMachine()
         Dim folder = Ui.Path("start")
         Dim saved = IO.Path.Combine(folder, "XML", "comp_" & Environment.MachineName.ToUpper & ".xml")
-        Dim scan As String = String.Empty, dump As String = String.Empty
+        Dim scan As String = String.Empty, loops As Integer
         Using program = Start(folder, "/runlocal")
             ' Not yet configured, the program then waits on its first-run question; the scan is saved before it.
             For i = 1 To 600
@@ -23,17 +35,26 @@ Public Class StartTests
                 If IO.File.Exists(saved) Then scan = IO.File.ReadAllText(saved)
                 If scan.Contains("<Startup>") OrElse program.HasExited Then Exit For
             Next
-            ' By then the splash is gone: Mono dumps every thread's stack to the output on SIGQUIT.
-            Threading.Thread.Sleep(2000)
-            Process.Start("sh", "-c ""kill -QUIT " & program.Id & """").WaitForExit()
-            Threading.Thread.Sleep(2000)
-            If Not program.HasExited Then program.Kill()
-            dump = program.StandardOutput.ReadToEnd()
+            loops = MessageLoops(program)
         End Using
-        ' Only the main window's message loop is left; the splash's would take its X events and hang it.
-        Assert.Equal(1, Text.RegularExpressions.Regex.Matches(dump, "Application\.Run \(System\.Windows\.Forms\.ApplicationContext\)").Count)
+        Assert.Equal(1, loops)
         Assert.Contains("<Column1>Name</Column1>" & vbLf & "    <Column2>LOCALHOST</Column2>", scan.Replace(vbCrLf, vbLf))
         Assert.Contains("<Column2>Microsoft Windows 7 Professional</Column2>", scan)
+    End Sub
+
+    <Fact>
+    Public Sub ADomainStartHidesTheSplashBeforeItsFirstRunQuestion()
+        Dim folder = Ui.Path("domainstart")
+        Dim loops As Integer
+        Using program = Start(folder, String.Empty)
+            ' The main window's Shown creates the XML folder, then asks to be configured and waits.
+            For i = 1 To 600
+                Threading.Thread.Sleep(100)
+                If IO.Directory.Exists(IO.Path.Combine(folder, ".config", "ManagePC", "XML")) OrElse program.HasExited Then Exit For
+            Next
+            loops = MessageLoops(program)
+        End Using
+        Assert.Equal(1, loops)
     End Sub
 
     <Fact>

@@ -21,6 +21,7 @@ Namespace My
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
             Me.MainForm = My.Forms.NewMainForm
+            AddHandler Me.MainForm.VisibleChanged, Sub() If Me.MainForm.Visible Then Me.HideSplashScreen()
         End Sub
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _

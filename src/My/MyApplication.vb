@@ -11,8 +11,11 @@ Namespace My
         ''' Forms are kept per thread, so the splash's first tick builds a NewMainForm of its own; the
         ''' main thread waits for that tick, as text drawn on two threads at once crashes libgdiplus.
         ''' Mono hides the splash by disposing it from the main thread, which does not end its loop;
-        ''' left running, that loop takes X events that the main window waits for and hangs it. So the
-        ''' loop ends itself, on its own thread, when it is idle and the splash is gone.
+        ''' left running, that loop takes X events that the main window and its dialogs wait for, and
+        ''' hangs or crashes them. So the loop ends itself, on its own thread, when it is idle and the
+        ''' splash is gone. Mono hides it only after the main form's Load, but in domain mode Load shows
+        ''' the form, whose Shown then asks the first-run question; so OnCreateMainForm also hides the
+        ''' splash as soon as the main form becomes visible.
         ''' </summary>
         Protected Overrides Function OnInitialize(ByVal commandLineArgs As ReadOnlyCollection(Of String)) As Boolean
             If Me.EnableVisualStyles Then Global.System.Windows.Forms.Application.EnableVisualStyles()
